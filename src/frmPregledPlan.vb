@@ -1,0 +1,3 @@
+Public Class frmPregledPlan
+
+End Class

@@ -1,0 +1,3 @@
+Public Class frmSporediPlan
+
+End Class
