@@ -159,6 +159,7 @@ Module ModulOpst
             logWriter.WriteLine(Dns.GetHostName() & vbTab & IPAdresa(2).ToString & vbTab & KorisnikIme & vbTab & KorisnikPrezime & vbTab & Now)
             logWriter.Close()
         Catch ex As Exception
+            If logWriter IsNot Nothing Then logWriter.Close()
             logWriter = File.AppendText("C:\Pelvovex\AlteVio\log_" & Now.Year & "_" & Now.Month & ".log")
             logWriter.WriteLine(Dns.GetHostName() & vbTab & "bez adresa" & vbTab & KorisnikIme & vbTab & KorisnikPrezime & vbTab & Now)
             logWriter.Close()

@@ -4,6 +4,7 @@ Imports Microsoft.Win32
 Public Class frmGlavna
 
     Private Sub frmGlavna_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Jazici()
         NajdiUpdate()
 
         Dim denes As Date
@@ -17,8 +18,6 @@ Public Class frmGlavna
         Me.MeniDole.Enabled = False
 
         Registry.SetValue("HKEY_CURRENT_USER\Control Panel\International", "sShortDate", "dd-MM-yyyy")
-
-        Jazici()
 
     End Sub
 

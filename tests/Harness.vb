@@ -1,0 +1,141 @@
+' Test helpers: the program's forms run on one UI thread as in the program; message boxes that the code
+' opens are answered; the database rows that tests make are cleared through the program's connection.
+Imports System.Data.SqlClient
+Imports System.Reflection
+Imports System.Runtime.ExceptionServices
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Friend Module Ui
+    Private invoker As Control
+    ' An exception that an event handler of the program threw, which WinForms would otherwise show and swallow.
+    Private uiFailure As Exception
+
+    Private Sub EnsureThread()
+        If invoker IsNot Nothing Then Return
+        Dim ready As New ManualResetEvent(False)
+        Dim worker As New Thread(Sub()
+                                     AddHandler Application.ThreadException, Sub(sender, e) uiFailure = e.Exception
+                                     invoker = New Control
+                                     invoker.CreateControl()
+                                     Dim handle = invoker.Handle
+                                     ready.Set()
+                                     Application.Run()
+                                 End Sub)
+        worker.SetApartmentState(ApartmentState.STA)
+        worker.IsBackground = True
+        worker.Start()
+        ready.WaitOne()
+    End Sub
+
+    Public Sub Run(ByVal action As Action)
+        EnsureThread()
+        Dim failure As Exception = Nothing
+        uiFailure = Nothing
+        invoker.Invoke(Sub()
+                           Try
+                               action()
+                           Catch ex As Exception
+                               failure = ex
+                           End Try
+                       End Sub)
+        If failure Is Nothing Then failure = uiFailure
+        If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ' Runs the action on the UI thread and closes each message box it opens; gives back their texts.
+    Public Function Answering(ByVal action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Run(Sub()
+                Dim timer As New Windows.Forms.Timer With {.Interval = 150}
+                AddHandler timer.Tick, Sub()
+                                           For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                               Dim field = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                               texts.Add(CStr(field.GetValue(box)))
+                                               box.Close()
+                                           Next
+                                       End Sub
+                timer.Start()
+                Try
+                    action()
+                Finally
+                    timer.Stop()
+                    timer.Dispose()
+                End Try
+            End Sub)
+        Return texts
+    End Function
+
+    ' Lets the UI thread handle what the code queued (shown forms, their Load events).
+    Public Sub Pump()
+        Run(Sub() Application.DoEvents())
+    End Sub
+End Module
+
+Friend Module Db
+    Public Function Query(ByVal sql As String) As DataTable
+        Using con As New SqlConnection(ModulOpst.Konekcija), da As New SqlDataAdapter(sql, con)
+            Dim table As New DataTable
+            da.Fill(table)
+            Return table
+        End Using
+    End Function
+
+    Public Sub Execute(ByVal sql As String)
+        Using con As New SqlConnection(ModulOpst.Konekcija), cmd As New SqlCommand(sql, con)
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' Back to the seed rows of db/schema.sql, with the administrator's first password changed.
+    Public Sub Reset(Optional ByVal adminPassword As String = "tajna")
+        Execute("DELETE FROM dRabVreme; DELETE FROM dMesecna; DELETE FROM dPrintSQL; DELETE FROM dPrivLokacii; DELETE FROM dPrivDelEdinici; " &
+                "DELETE FROM dKorisnici WHERE korKluc > 1; DELETE FROM dProekti WHERE proKluc > 0; DELETE FROM dLokacii WHERE lokKluc > 1; " &
+                "DELETE FROM dAktivnosti WHERE aktKluc NOT IN (0, 1000, 2000, 5100, 5200, 5300, 5400, 5500); " &
+                "UPDATE dKorisnici SET korLozinka = '" & adminPassword & "' WHERE korKluc = 1")
+    End Sub
+End Module
+
+Friend Module Program
+    Public ReadOnly Property Forms As Global.CybeLio.My.MyProject.MyForms
+        Get
+            Return Global.CybeLio.My.MyProject.Forms
+        End Get
+    End Property
+
+    ' Opens the main window as the program does and logs in through frmVlez.
+    Public Sub StartAndLogIn(Optional ByVal user As String = "admin", Optional ByVal password As String = "tajna")
+        Run(Sub()
+                Forms.frmGlavna.Show()
+                Application.DoEvents()
+                Forms.frmVlez.txtKorisnikID.Text = user
+                Forms.frmVlez.txtKorisnikLozinka.Text = password
+                Forms.frmVlez.btnVlez.PerformClick()
+            End Sub)
+    End Sub
+
+    ' Closes every form the program opened, so that the next test starts afresh.
+    Public Sub CloseAll()
+        Run(Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                    f.Close()
+                    f.Dispose()
+                Next
+            End Sub)
+    End Sub
+End Module
+
+Friend Module Repo
+    ' The checkout's root folder, found upward from the test assembly.
+    Public ReadOnly Property Root As String
+        Get
+            Dim folder = AppDomain.CurrentDomain.BaseDirectory
+            While Not IO.File.Exists(IO.Path.Combine(folder, "db", "schema.sql"))
+                folder = IO.Path.GetDirectoryName(folder.TrimEnd(IO.Path.DirectorySeparatorChar))
+            End While
+            Return folder
+        End Get
+    End Property
+End Module
