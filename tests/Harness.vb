@@ -14,6 +14,8 @@ Friend Module Ui
 
     Private Sub EnsureThread()
         If invoker IsNot Nothing Then Return
+        ' The update check leaves its response open; in one process the tests start the program many times.
+        Net.ServicePointManager.DefaultConnectionLimit = 1000
         Dim ready As New ManualResetEvent(False)
         Dim worker As New Thread(Sub()
                                      AddHandler Application.ThreadException, Sub(sender, e) uiFailure = e.Exception
