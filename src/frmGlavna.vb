@@ -158,6 +158,15 @@ Public Class frmGlavna
         End With
     End Sub
 
+    Private Sub VnesNaPLanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VnesNaPLanToolStripMenuItem.Click
+        With frmNedelenPlan
+            .MdiParent = Me
+            .WindowState = FormWindowState.Normal
+            .StartPosition = FormStartPosition.CenterScreen
+            .Show()
+        End With
+    End Sub
+
     Private Sub PregledMesecen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PregledMesecen.Click
         With frmMesecenPregled
             .MdiParent = Me

@@ -91,6 +91,36 @@ Friend Module Db
         End Using
     End Sub
 
+    ' An employee of location 1 (level 1) with the given key.
+    Public Sub AddEmployee(ByVal key As Integer, ByVal name As String, ByVal surname As String, Optional ByVal location As Integer = 1)
+        Execute("INSERT INTO dKorisnici (korKluc, korIme, korPrezime, korUser, korLozinka, korPrivilegii, korStatus, korFirma, korSektor) VALUES (" &
+                key & ", N'" & name & "', N'" & surname & "', N'user" & key & "', N'pass', 1, 1, 1, " & location & ")")
+    End Sub
+
+    ' One dRabVreme entry as frmRabotnoVreme writes it, from hh:mm to hh:mm of the day.
+    Public Sub AddEntry(ByVal employee As Integer, ByVal day As Date, ByVal key As Integer, ByVal fromTime As String, ByVal toTime As String,
+                        Optional ByVal activity As Integer = 1000, Optional ByVal project As Integer = 0, Optional ByVal location As Integer = 1)
+        Dim start = day.Date + TimeSpan.Parse(fromTime)
+        Dim finish = day.Date + TimeSpan.Parse(toTime)
+        Dim minutes = CInt((finish - start).TotalMinutes)
+        Using con As New SqlConnection(ModulOpst.Konekcija), cmd As New SqlCommand(
+            "INSERT INTO dRabVreme(vreKluc, vreDosie, vreData, vreDataOd, vreDataDo, vreCas, vreMin, vreAktivnost, vreProekt, vreLokacija, vreOpis, vreOdobreno) " &
+            "VALUES (@kluc, @dosie, @data, @od, @do, @cas, @min, @akt, @pro, @lok, N'opis', 0)", con)
+            cmd.Parameters.AddWithValue("@kluc", key)
+            cmd.Parameters.AddWithValue("@dosie", employee)
+            cmd.Parameters.AddWithValue("@data", day.Date)
+            cmd.Parameters.AddWithValue("@od", start)
+            cmd.Parameters.AddWithValue("@do", finish)
+            cmd.Parameters.AddWithValue("@cas", minutes \ 60)
+            cmd.Parameters.AddWithValue("@min", minutes Mod 60)
+            cmd.Parameters.AddWithValue("@akt", activity)
+            cmd.Parameters.AddWithValue("@pro", project)
+            cmd.Parameters.AddWithValue("@lok", location)
+            con.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
     ' Back to the seed rows of db/schema.sql, with the administrator's first password changed.
     Public Sub Reset(Optional ByVal adminPassword As String = "tajna")
         Execute("DELETE FROM dRabVreme; DELETE FROM dMesecna; DELETE FROM dPrintSQL; DELETE FROM dPrivLokacii; DELETE FROM dPrivDelEdinici; " &
@@ -101,6 +131,7 @@ Friend Module Db
 End Module
 
 Friend Module Program
+    ' The program's default form instances; they are per thread, so use them inside Run only.
     Public ReadOnly Property Forms As Global.CybeLio.My.MyProject.MyForms
         Get
             Return Global.CybeLio.My.MyProject.Forms

@@ -85,6 +85,8 @@ Public Module Database
                         cmd.ExecuteNonQuery()
                     End Using
                 Next
+                ' Connections opened later take citext as text only when the type list is read again.
+                con.ReloadTypes()
             End Using
             Using con = Connect(database)
                 Dim batch As New StringBuilder
