@@ -74,16 +74,12 @@ Public Class frmRabotnoVreme
         OtvoriSifrarnik(cmbAktivnost, 3)
     End Sub
 
-    Private Function VrabotenOdbran() As Boolean
+    ' Entries are made only for a confirmed employee: the entry group stays closed until then.
+    Private Sub btnPotvrda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPotvrda.Click
         If CInt(cmbVraboten.SelectedValue) = 0 Then
             MsgBox("Одберете вработен", MsgBoxStyle.Information, "Pelvovex-Информација")
-            Return False
+            Exit Sub
         End If
-        Return True
-    End Function
-
-    Private Sub btnPotvrda_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPotvrda.Click
-        If Not VrabotenOdbran() Then Exit Sub
         gbAktivnost.Enabled = True
         gbZaDen.Enabled = False
         MaxSifra()
@@ -98,7 +94,6 @@ Public Class frmRabotnoVreme
     End Sub
 
     Private Sub btnVnesi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVnesi.Click
-        If Not VrabotenOdbran() Then Exit Sub
         MaxSifra()
 
         Dim DataOd As Date = txtData.Value.Date + txtOd.Value.TimeOfDay

@@ -144,12 +144,15 @@ Public Module Database
                         For i = 0 To reader.FieldCount - 1
                             result.Columns.Add(New Column With {
                                 .Name = Spelling(reader.GetName(i), sql),
-                                .Type = reader.GetFieldType(i),
+                                .Type = If(reader.GetFieldType(i) Is GetType(DateOnly), GetType(DateTime), reader.GetFieldType(i)),
                                 .Scale = If(schema(i).NumericScale, 4)})
                         Next
                         While reader.Read()
                             Dim values(reader.FieldCount - 1) As Object
                             reader.GetValues(values)
+                            For i = 0 To values.Length - 1
+                                If TypeOf values(i) Is DateOnly Then values(i) = CType(values(i), DateOnly).ToDateTime(TimeOnly.MinValue)
+                            Next
                             result.Rows.Add(values)
                         End While
                         results.Add(result)
