@@ -14,6 +14,11 @@ Friend Module Ui
 
     Private Sub EnsureThread()
         If invoker IsNot Nothing Then Return
+        ' The report placeholders, under the names the code loads (DESIGN: Mono reads J:\Reports\x as one file name).
+        For Each report In IO.Directory.GetFiles(IO.Path.Combine(Repo.Root, "reports"))
+            IO.File.Copy(report, "J:\Reports\" & IO.Path.GetFileName(report), True)
+            IO.File.Copy(report, ModulOpst.PatekaPrint & "\" & IO.Path.GetFileName(report), True)
+        Next
         ' The update check leaves its response open; in one process the tests start the program many times.
         Net.ServicePointManager.DefaultConnectionLimit = 1000
         Dim ready As New ManualResetEvent(False)
