@@ -15,8 +15,8 @@ Public Class frmAktivnosti
     Dim Otkazi As Integer = 0
     Dim sqlPrint As String
     Dim barajPrint As String = ""
-    Dim Tabela As String
-    Dim Report As String
+    Dim Tabela As String = "dAktivnosti"
+    Dim Report As String = "crAktivnosti.rpt"
     ''' <summary>
     ''' aktStatus as stored: 1 means active (box unchecked) and 0 means passive (box checked).
     ''' </summary>

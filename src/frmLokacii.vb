@@ -12,7 +12,7 @@ Public Class frmLokacii
     Dim Otkazi As Integer = 0
     Dim sqlPrint As String
     Dim sqlPrintBaraj As String = ""
-    Dim Tabela, Report As String
+    Dim Tabela As String = "dLokacii", Report As String = "crLokacii.rpt"
     Dim pasiven As Integer
     ''' <summary>
     ''' Defaults only. PodgotovkaZaBaraj sets these before each search.

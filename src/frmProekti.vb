@@ -9,8 +9,8 @@ Public Class frmProekti
     Dim NovVnes As Integer = 0 '0 = Nikoj vo ova polinje ne e vo Nov Vnes; 1 = Nekoj od ovie polinja e vo Nov Vnes;
     Dim Otkazi As Integer = 0
     Dim sqlPrint As String
-    Dim Tabela As String
-    Dim Report As String
+    Dim Tabela As String = "dProekti"
+    Dim Report As String = "crProekti.rpt"
     Dim SifraOd As Integer = 0
     Dim SifraDo As Integer = 00
     Dim pasiven As Integer    '1=pasiven; 0=aktiven;

@@ -5,8 +5,8 @@ Public Class frmVraboteni
     Private NovVnes As Integer = 0
     Private Otkazi As Integer = Nothing
     Private sqlPrint As String
-    Private Tabela As String
-    Private Report As String
+    Private Tabela As String = "dKorisnici"
+    Private Report As String = "crVraboteni.rpt"
     Private pasiven As Integer
     Private TipKorisnik As Integer
     Private kojaFirma As Integer
@@ -441,8 +441,14 @@ Public Class frmVraboteni
         cmbFirma.ValueMember = "firKluc"
     End Sub
 
+    ' Refilling the list raises this event again (under Mono on every refill), so the refill it starts does not start another.
+    Private PolniFirma As Boolean = False
+
     Private Sub cmbFirma_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbFirma.SelectedIndexChanged
+        If PolniFirma Then Exit Sub
+        PolniFirma = True
         PopolniFirma()
+        PolniFirma = False
     End Sub
 #End Region
 

@@ -1,0 +1,51 @@
+Public Class PrintTests
+    Implements IDisposable
+
+    Public Sub New()
+        Db.Reset()
+        Db.AddEmployee(2, "Ана", "Петрова")
+        Db.AddEmployee(3, "Иван", "Иванов")
+        Db.Execute("INSERT INTO dProekti (proKluc, proSifra, proIme, proStatus) VALUES (1, N'P-1', N'Мост', 1); " &
+                   "INSERT INTO dProekti (proKluc, proSifra, proIme, proStatus) VALUES (2, N'P-2', N'Пат', 1); " &
+                   "INSERT INTO dLokacii (lokKluc, lokIme, lokStatus) VALUES (2, N'Скопје', 1)")
+        StartAndLogIn()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+    End Sub
+
+    ' A control of a form by name (controls are Friend, so late binding does not see them).
+    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
+        Return owner.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(owner)
+    End Function
+
+    ' Rows the viewer of frmPreglediCr shows after the register's print button.
+    Private Shared Function Printed(ByVal register As Object, ByVal report As String) As Integer
+        CType(Member(register, "btnPecati"), Button).PerformClick()
+        Dim viewer = Forms.frmPreglediCr.CrystalReportViewer1
+        Assert.Equal(report, viewer.lblReport.Text)
+        Return viewer.gridRows.Rows.Count
+    End Function
+
+    <Theory>
+    <InlineData("MeniGoreAdmin", "frmVraboteni", "crVraboteni.rpt", 3, 1, "Ан")>
+    <InlineData("MeniGoreAdminAktivnosti", "frmAktivnosti", "crAktivnosti.rpt", 7, 1, "Пра")>
+    <InlineData("MeniGoreAdminProekti", "frmProekti", "crProekti.rpt", 2, 1, "Мо")>
+    <InlineData("MeniGoreAdminLokacii", "frmLokacii", "crLokacii.rpt", 2, 1, "Ско")>
+    Public Sub RegisterPrintsItsListAndItsSearch(ByVal menu As String, ByVal form As String, ByVal report As String, ByVal listed As Integer, ByVal searchBy As Integer, ByVal text As String)
+        Run(Sub()
+                CType(Member(Forms.frmGlavna, menu), ToolStripMenuItem).PerformClick()
+                Dim register As Object = Member(Forms, form)
+                Dim grid = CType(Member(register, "gridBaza"), DataGridView)
+                Assert.Equal(listed, grid.Rows.Count)
+                Assert.Equal(listed, Printed(register, report))
+
+                CType(Member(register, "cmbBaraj"), ComboBox).SelectedIndex = searchBy
+                CType(Member(register, "txtBaraj"), TextBox).Text = text
+                CType(Member(register, "btnBaraj"), Button).PerformClick()
+                Assert.Equal(1, grid.Rows.Count)
+                Assert.Equal(1, Printed(register, report))
+            End Sub)
+    End Sub
+End Class
