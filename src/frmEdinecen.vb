@@ -155,13 +155,13 @@ Public Class frmEdinecen
     End Sub
 
     ''' <summary>
-    ''' Keeps DataOd in step with the start picker. Only free-period mode (index 2) moves the end
+    ''' Keeps DataOd in step with the start picker. Only week mode (index 0) moves the end
     ''' date to start + 6. In the other modes txtDataDo is reset to whatever DataDo already holds.
     ''' </summary>
     Private Sub txtDataOd_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDataOd.ValueChanged
         DataOd = txtDataOd.Value
 
-        If cmbPeriod.SelectedIndex = 2 Then
+        If cmbPeriod.SelectedIndex = 0 Then
 
             ' txtDataDo has no change handler. An end date typed by the user reaches DataDo only
             ' when a project or activity helper copies txtDataDo.Value.
@@ -673,11 +673,8 @@ Public Class frmEdinecen
         myCommand = New SqlCommand(VkVremeQuery, myConnection)
         myCommand.Parameters.AddWithValue("@Dosie", CStr(EdinecenDosie))
         myCommand.Parameters.AddWithValue("@Proekt", CStr(NajdeProekt))
-        ' Here the month and year come from the start picker, while the day list and day counts
-        ' use EdinecenDataMesec and EdinecenDataGodina. The month totals match the other columns
-        ' only when both refer to the same month.
-        myCommand.Parameters.AddWithValue("@Mesec", Format(DataOd, "MM"))
-        myCommand.Parameters.AddWithValue("@Godina", CStr(DataOd.Year))
+        myCommand.Parameters.AddWithValue("@Mesec", CStr(EdinecenDataMesec))
+        myCommand.Parameters.AddWithValue("@Godina", CStr(EdinecenDataGodina))
         myCommand.Parameters.AddWithValue("@DataOd", Format(DataOd, "yyyy/MM/dd"))
         myCommand.Parameters.AddWithValue("@DataDo", Format(DataDo, "yyyy/MM/dd"))
         reader = myCommand.ExecuteReader()
@@ -719,8 +716,8 @@ Public Class frmEdinecen
         myCommand = New SqlCommand(VkVremeQuery, myConnection)
         myCommand.Parameters.AddWithValue("@Dosie", CStr(EdinecenDosie))
         myCommand.Parameters.AddWithValue("@Proekt", CStr(NajdeProekt))
-        myCommand.Parameters.AddWithValue("@Mesec", Format(DataOd, "MM"))
-        myCommand.Parameters.AddWithValue("@Godina", CStr(DataOd.Year))
+        myCommand.Parameters.AddWithValue("@Mesec", CStr(EdinecenDataMesec))
+        myCommand.Parameters.AddWithValue("@Godina", CStr(EdinecenDataGodina))
         myCommand.Parameters.AddWithValue("@DataOd", Format(DataOd, "yyyy/MM/dd"))
         myCommand.Parameters.AddWithValue("@DataDo", Format(DataDo, "yyyy/MM/dd"))
         reader = myCommand.ExecuteReader()
@@ -894,8 +891,8 @@ Public Class frmEdinecen
 
     ''' <summary>
     ''' Writes one dPrintSQL row per time entry in DataOd..DataDo, together with the employee, the
-    ''' printed range and that day's total. It has no month branch, so month mode also uses the
-    ''' DataOd/DataDo fields.
+    ''' printed range and that day's total. Month mode takes the whole month that the day list shows
+    ''' (EdinecenDataMesec, EdinecenDataGodina).
     ''' </summary>
     Private Sub SpremiNedelen()
         BrisiPrintSql()
@@ -923,8 +920,8 @@ Public Class frmEdinecen
 
         myCommand = New SqlCommand(SQLQuerySpremi, myConnection)
         myCommand.Parameters.AddWithValue("@Dosie", CStr(EdinecenDosie))
-        myCommand.Parameters.AddWithValue("@DataOd", Format(DataOd, "yyyy/MM/dd"))
-        myCommand.Parameters.AddWithValue("@DataDo", Format(DataDo, "yyyy/MM/dd"))
+        myCommand.Parameters.AddWithValue("@DataOd", Format(If(cmbPeriod.SelectedIndex = 1, DateSerial(EdinecenDataGodina, EdinecenDataMesec, 1), DataOd), "yyyy/MM/dd"))
+        myCommand.Parameters.AddWithValue("@DataDo", Format(If(cmbPeriod.SelectedIndex = 1, DateSerial(EdinecenDataGodina, EdinecenDataMesec + 1, 0), DataDo), "yyyy/MM/dd"))
         reader = myCommand.ExecuteReader()
 
         If reader.HasRows = True Then
@@ -1197,8 +1194,8 @@ Public Class frmEdinecen
         myCommand = New SqlCommand(VkVremeQuery, myConnection)
         myCommand.Parameters.AddWithValue("@Dosie", CStr(EdinecenDosie))
         myCommand.Parameters.AddWithValue("@Aktivnost", CStr(NajdeAktivnost))
-        myCommand.Parameters.AddWithValue("@Mesec", Format(DataOd, "MM"))
-        myCommand.Parameters.AddWithValue("@Godina", CStr(DataOd.Year))
+        myCommand.Parameters.AddWithValue("@Mesec", CStr(EdinecenDataMesec))
+        myCommand.Parameters.AddWithValue("@Godina", CStr(EdinecenDataGodina))
         myCommand.Parameters.AddWithValue("@DataOd", Format(DataOd, "yyyy/MM/dd"))
         myCommand.Parameters.AddWithValue("@DataDo", Format(DataDo, "yyyy/MM/dd"))
         reader = myCommand.ExecuteReader()
@@ -1239,8 +1236,8 @@ Public Class frmEdinecen
         myCommand = New SqlCommand(VkVremeQuery, myConnection)
         myCommand.Parameters.AddWithValue("@Dosie", CStr(EdinecenDosie))
         myCommand.Parameters.AddWithValue("@Aktivnost", CStr(NajdeAktivnost))
-        myCommand.Parameters.AddWithValue("@Mesec", Format(DataOd, "MM"))
-        myCommand.Parameters.AddWithValue("@Godina", CStr(DataOd.Year))
+        myCommand.Parameters.AddWithValue("@Mesec", CStr(EdinecenDataMesec))
+        myCommand.Parameters.AddWithValue("@Godina", CStr(EdinecenDataGodina))
         myCommand.Parameters.AddWithValue("@DataOd", Format(DataOd, "yyyy/MM/dd"))
         myCommand.Parameters.AddWithValue("@DataDo", Format(DataDo, "yyyy/MM/dd"))
         reader = myCommand.ExecuteReader()

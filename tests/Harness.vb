@@ -74,6 +74,11 @@ Friend Module Ui
         Return texts
     End Function
 
+    ' Raises a control's event as the user's action would (On<Event> is protected).
+    Public Sub Raise(ByVal target As Control, ByVal method As String)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    End Sub
+
     ' Lets the UI thread handle what the code queued (shown forms, their Load events).
     Public Sub Pump()
         Run(Sub() Application.DoEvents())

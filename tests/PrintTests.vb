@@ -48,4 +48,45 @@ Public Class PrintTests
                 Assert.Equal(1, Printed(register, report))
             End Sub)
     End Sub
+
+    Private Shared Function Viewer() As CrystalDecisions.Windows.Forms.CrystalReportViewer
+        Return Forms.frmPreglediCr.CrystalReportViewer1
+    End Function
+
+    <Fact>
+    Public Sub PeriodicReviewPrintsTheSelectedDayAndTheWeek()
+        Db.AddEntry(2, Now.Date, 1, "08:00", "12:00", project:=1)
+        Db.AddEntry(2, Now.Date, 2, "12:30", "16:00", project:=2)
+        Db.AddEntry(3, Now.Date.AddDays(1), 1, "08:00", "10:00", project:=1)
+        Run(Sub()
+                Forms.frmGlavna.ПериодиченПрегледToolStripMenuItem.PerformClick()
+                Dim review = Forms.frmPeriodicenPregled
+                review.btnPrikazi.PerformClick()
+                review.btnPregledEdinecen.PerformClick()
+                Assert.Equal("crPregledNedelen.rpt", Viewer().lblReport.Text)
+                Assert.Equal(3, Viewer().gridRows.Rows.Count)
+
+                review.cmbPeriod.SelectedIndex = 1
+                review.btnPrikazi.PerformClick()
+                review.gridBaza.CurrentCell = review.gridBaza.Rows(0).Cells(1)
+                review.btnPregledEdinecen.PerformClick()
+                Assert.Equal("crPregledDneven.rpt", Viewer().lblReport.Text)
+                Assert.Equal(2, Viewer().gridRows.Rows.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ActivityReviewPrintsItsSummary()
+        Db.AddEntry(2, Now.Date, 1, "08:00", "12:00", activity:=1000)
+        Db.AddEntry(2, Now.Date, 2, "12:00", "12:30", activity:=2000)
+        Run(Sub()
+                Forms.frmGlavna.НеделенПрегледToolStripMenuItem.PerformClick()
+                Dim review = Forms.frmPregledAktivnosti
+                review.btnPrikazi.PerformClick()
+                Assert.Equal(2, review.gridBaza.Rows.Count)
+                review.btnPregledZbiren.PerformClick()
+                Assert.Equal("crPregledAktivnostiZbiren.rpt", Viewer().lblReport.Text)
+                Assert.Equal(2, Viewer().gridRows.Rows.Count)
+            End Sub)
+    End Sub
 End Class

@@ -1,0 +1,110 @@
+Public Class ReviewTests
+    Implements IDisposable
+
+    ' The first of last month: the reviews are run for a month other than the current one.
+    Private ReadOnly Month As Date = New Date(Now.Year, Now.Month, 1).AddMonths(-1)
+
+    Public Sub New()
+        Db.Reset()
+        Db.AddEmployee(2, "Ана", "Петрова")
+        Db.AddEmployee(3, "Иван", "Иванов")
+        Db.Execute("INSERT INTO dProekti (proKluc, proSifra, proIme, proStatus) VALUES (1, N'P-1', N'Мост', 1)")
+        Db.AddEntry(2, Month.AddDays(2), 1, "08:00", "12:15", project:=1)
+        Db.AddEntry(2, Month.AddDays(2), 2, "12:15", "12:45", activity:=2000, project:=1)
+        Db.AddEntry(2, Month.AddDays(2), 3, "12:45", "16:30", project:=1)
+        Db.AddEntry(2, Month.AddDays(3), 1, "08:00", "16:00", activity:=5100)
+        Db.AddEntry(3, Month.AddDays(4), 1, "08:00", "16:00", activity:=5200)
+        Db.AddEntry(2, Now.Date, 1, "08:00", "09:00", project:=1)
+        StartAndLogIn()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+    End Sub
+
+    Private Function OpenMonthly() As frmMesecenPregled
+        Dim monthly As frmMesecenPregled = Nothing
+        Run(Sub()
+                Forms.frmGlavna.PregledMesecen.PerformClick()
+                monthly = Forms.frmMesecenPregled
+                monthly.txtMesec.Text = CStr(Month.Month)
+                monthly.txtGodina.Text = CStr(Month.Year)
+                Raise(monthly.txtMesec, "OnLostFocus")
+                monthly.btnObnovi.PerformClick()
+            End Sub)
+        Return monthly
+    End Function
+
+    ' The monthly review's double-click on the employee's row, which opens frmEdinecen for that month.
+    Private Function OpenIndividual(ByVal employee As Integer) As frmEdinecen
+        Dim monthly = OpenMonthly()
+        Dim individual As frmEdinecen = Nothing
+        Run(Sub()
+                Dim row = monthly.gridBaza.Rows.Cast(Of DataGridViewRow)().First(Function(r) CInt(r.Cells(0).Value.ToString()) = employee)
+                monthly.gridBaza.CurrentCell = row.Cells(0)
+                Raise(monthly.gridBaza, "OnDoubleClick")
+                individual = Forms.frmEdinecen
+            End Sub)
+        Return individual
+    End Function
+
+    <Fact>
+    Public Sub MonthlyRefreshBuildsTheMonthFromEntries()
+        Dim monthly = OpenMonthly()
+        Dim workdays = Enumerable.Range(0, Date.DaysInMonth(Month.Year, Month.Month)).Select(Function(d) Month.AddDays(d)).Count(Function(d) d.DayOfWeek <> DayOfWeek.Saturday AndAlso d.DayOfWeek <> DayOfWeek.Sunday)
+        Run(Sub()
+                Assert.Equal(CStr(workdays * 8), monthly.txtRabCasovi.Text)
+                Assert.Equal(4, monthly.gridBaza.Rows.Count)
+            End Sub)
+        Dim ana = Db.Query("SELECT mesDen3, mesDen4, mesVkupno, mesPauza, mesRR, mesGO, mesBol FROM dMesecna WHERE mesKluc = 2 AND mesMesec = " & Month.Month & " AND mesGodina = " & Month.Year).Rows(0)
+        Assert.Equal({"08:00", "08:00", "16:00", "00:30", "08:00", "1", "0"}, ana.ItemArray.Select(Function(v) v.ToString()))
+        Dim ivan = Db.Query("SELECT mesDen5, mesBol FROM dMesecna WHERE mesKluc = 3 AND mesMesec = " & Month.Month).Rows(0)
+        Assert.Equal({"08:00", "1"}, ivan.ItemArray.Select(Function(v) v.ToString()))
+    End Sub
+
+    <Fact>
+    Public Sub IndividualShowsTheChosenMonthWithItsSummaries()
+        Dim individual = OpenIndividual(2)
+        Run(Sub()
+                Assert.Equal(2, individual.gridBaza.Rows.Count)
+                Assert.Equal(Month.AddDays(2), CDate(individual.gridBaza.Rows(0).Cells(1).Value.ToString()))
+                individual.gridBaza.CurrentCell = individual.gridBaza.Rows(0).Cells(1)
+                Assert.Equal(3, individual.gridBaza1.Rows.Count)
+                Dim projects = individual.gridProekti.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", {1, 2, 3}.Select(Function(c) r.Cells(c).Value.ToString())))
+                Assert.Equal({"0|1|08:00", "P-1|1|08:30"}, projects.OrderBy(Function(p) p))
+            End Sub)
+    End Sub
+
+    Private Shared Function Printed(ByVal print As Button) As String
+        print.PerformClick()
+        Dim viewer = Forms.frmPreglediCr.CrystalReportViewer1
+        Return viewer.lblReport.Text & " " & viewer.gridRows.Rows.Count
+    End Function
+
+    <Fact>
+    Public Sub IndividualPrintsDayPeriodsAndSummaries()
+        Dim individual = OpenIndividual(2)
+        Run(Sub()
+                individual.gridBaza.CurrentCell = individual.gridBaza.Rows(0).Cells(1)
+                Assert.Equal("crPregledDneven.rpt 3", Printed(individual.btnPregledZbiren))
+                Assert.Equal("crPregledMes.rpt 4", Printed(individual.btnPeriodicen))
+                Assert.Equal("crPregledProektiZbiren.rpt 2", Printed(individual.btnZbirenProekti))
+                Assert.Equal("crPregledAktivnostiZbiren.rpt 3", Printed(individual.btnZbirenAktivnosti))
+
+                individual.cmbPeriod.SelectedIndex = 0
+                individual.txtDataOd.Value = Month.AddDays(2)
+                Assert.Equal(Month.AddDays(8), individual.txtDataDo.Value.Date)
+                individual.btnPrikazi.PerformClick()
+                Assert.Equal("crPregledNedelen.rpt 4", Printed(individual.btnPeriodicen))
+
+                individual.cmbPeriod.SelectedIndex = 2
+                individual.txtDataOd.Value = Month.AddDays(3)
+                individual.txtDataDo.Value = Month.AddDays(3)
+                individual.txtDataOd.Value = Month.AddDays(3)
+                Assert.Equal(Month.AddDays(3), individual.txtDataDo.Value.Date)
+                individual.btnPrikazi.PerformClick()
+                Assert.Equal(1, individual.gridBaza.Rows.Count)
+                Assert.Equal("crPregledPeriodicen.rpt 1", Printed(individual.btnPeriodicen))
+            End Sub)
+    End Sub
+End Class
