@@ -499,7 +499,7 @@ Public Class frmProekti
 
 
 #Region "Procedura za Baraj po Sifra i Opis"
-    Dim prvclen As String = "proKluc"
+    Dim prvclen As String = "proSifra"
     Dim vtorclen As String = "proIme"
     Dim kojclen As String = "prevKluc"
 
@@ -509,11 +509,11 @@ Public Class frmProekti
         ' Index 0 searches by key and index 1 by description. Any other index keeps the previous
         ' column names.
         If cmbBaraj.SelectedIndex = 0 Then
-            prvclen = "proKluc"
+            prvclen = "proSifra"
             vtorclen = "proIme"
             kojclen = "proKluc"
         ElseIf cmbBaraj.SelectedIndex = 1 Then
-            prvclen = "proKluc"
+            prvclen = "proSifra"
             vtorclen = "proIme"
             kojclen = "proIme"
         End If

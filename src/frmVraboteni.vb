@@ -124,6 +124,8 @@ Public Class frmVraboteni
 
 #Region "Selection Change / Double click"
     Private Sub gridBaza_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gridBaza.SelectionChanged
+        ' Unbinding the grid (DataSource = Nothing) changes the selection with no current row left under Mono.
+        If gridBaza.CurrentRow Is Nothing Then Exit Sub
         PopolniPolinja()
     End Sub
 
@@ -342,6 +344,7 @@ Public Class frmVraboteni
         If cmbBaraj.SelectedIndex = 0 Then
             prvclen = "korKluc"
             vtorclen = "korIme"
+            tretclen = "korPrezime"
             kojclen = "korKluc"
         ElseIf cmbBaraj.SelectedIndex = 1 Then
             prvclen = "korKluc"

@@ -51,8 +51,8 @@ Friend Module Ui
         If failure IsNot Nothing Then ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
-    ' Runs the action on the UI thread and closes each message box it opens; gives back their texts.
-    Public Function Answering(ByVal action As Action) As List(Of String)
+    ' Runs the action on the UI thread and answers each message box it opens; gives back their texts.
+    Public Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
         Dim texts As New List(Of String)
         Run(Sub()
                 Dim timer As New Windows.Forms.Timer With {.Interval = 150}
@@ -60,7 +60,7 @@ Friend Module Ui
                                            For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
                                                Dim field = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                                texts.Add(CStr(field.GetValue(box)))
-                                               box.Close()
+                                               box.DialogResult = answer
                                            Next
                                        End Sub
                 timer.Start()
@@ -134,7 +134,7 @@ Friend Module Db
     ' Back to the seed rows of db/schema.sql, with the administrator's first password changed.
     Public Sub Reset(Optional ByVal adminPassword As String = "tajna")
         Execute("DELETE FROM dRabVreme; DELETE FROM dMesecna; DELETE FROM dPrintSQL; DELETE FROM dPrivLokacii; DELETE FROM dPrivDelEdinici; " &
-                "DELETE FROM dKorisnici WHERE korKluc > 1; DELETE FROM dProekti WHERE proKluc > 0; DELETE FROM dLokacii WHERE lokKluc > 1; " &
+                "DELETE FROM dKorisnici WHERE korKluc > 1; DELETE FROM dProekti WHERE proKluc > 0; DELETE FROM dLokacii WHERE lokKluc > 1; DELETE FROM dDelEdinica WHERE ediKluc > 1; " &
                 "DELETE FROM dAktivnosti WHERE aktKluc NOT IN (0, 1000, 2000, 5100, 5200, 5300, 5400, 5500); " &
                 "UPDATE dKorisnici SET korLozinka = '" & adminPassword & "' WHERE korKluc = 1")
     End Sub
