@@ -75,9 +75,14 @@ Friend Module Ui
     End Function
 
     ' Raises a control's event as the user's action would (On<Event> is protected).
-    Public Sub Raise(ByVal target As Control, ByVal method As String)
-        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {EventArgs.Empty})
+    Public Sub Raise(ByVal target As Control, ByVal method As String, Optional ByVal args As EventArgs = Nothing)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {If(args, EventArgs.Empty)})
     End Sub
+
+    ' A control of a form by name (controls are Friend, so late binding does not see them).
+    Public Function Member(ByVal owner As Object, ByVal name As String) As Object
+        Return owner.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(owner)
+    End Function
 
     ' Lets the UI thread handle what the code queued (shown forms, their Load events).
     Public Sub Pump()

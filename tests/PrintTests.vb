@@ -15,11 +15,6 @@ Public Class PrintTests
         CloseAll()
     End Sub
 
-    ' A control of a form by name (controls are Friend, so late binding does not see them).
-    Private Shared Function Member(ByVal owner As Object, ByVal name As String) As Object
-        Return owner.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(owner)
-    End Function
-
     ' Rows the viewer of frmPreglediCr shows after the register's print button.
     Private Shared Function Printed(ByVal register As Object, ByVal report As String) As Integer
         CType(Member(register, "btnPecati"), Button).PerformClick()

@@ -15,7 +15,7 @@ Public Class RegisterTests
     End Sub
 
     Private Shared Function Texts(ByVal grid As DataGridView) As List(Of String)
-        Return grid.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value.ToString()))).ToList()
+        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value.ToString()))).ToList()
     End Function
 
     Private Shared Sub Choose(ByVal grid As DataGridView, ByVal first As String)
@@ -121,6 +121,105 @@ Public Class RegisterTests
         Run(Sub()
                 Forms.frmGlavna.MeniGoreAdmin.PerformClick()
                 Assert.DoesNotContain(Forms.frmGlavna.MdiChildren, Function(f) TypeOf f Is frmVraboteni)
+            End Sub)
+    End Sub
+
+    ' New, change with passive, and delete, as each of the three code registers runs them.
+    Private Sub AddChangeDelete(ByVal register As Form, ByVal key As String, ByVal table As String, ByVal keyColumn As String, ByVal nameColumn As String, ByVal statusColumn As String)
+        Dim opis = CType(Member(register, "txtOpis"), TextBox)
+        Dim pasiven = CType(Member(register, "cbPasiven"), CheckBox)
+        Dim promeni = CType(Member(register, "btnPromeni"), Button)
+        Dim grid = CType(Member(register, "gridBaza"), DataGridView)
+        Run(Sub()
+                opis.Text = "Нов запис"
+                promeni.PerformClick()
+                Choose(grid, key)
+                Assert.Equal("Нов запис", opis.Text)
+                Assert.False(pasiven.Checked)
+                opis.Text = "Променет запис"
+                pasiven.Checked = True
+                promeni.PerformClick()
+            End Sub)
+        Dim where = " FROM " & table & " WHERE " & keyColumn & " = " & If(table = "dProekti", "N'" & key & "'", key)
+        Assert.Equal("Променет запис|0", String.Join("|", Db.Query("SELECT " & nameColumn & ", " & statusColumn & where).Rows(0).ItemArray))
+        Answering(Sub()
+                      Choose(grid, key)
+                      CType(Member(register, "btnBrisi"), Button).PerformClick()
+                  End Sub, DialogResult.Yes)
+        Assert.Equal(0, Db.Query("SELECT " & nameColumn & where).Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ActivitiesAreAddedChangedAndDeleted()
+        Dim register As frmAktivnosti = Nothing
+        Run(Sub()
+                Forms.frmGlavna.MeniGoreAdminAktivnosti.PerformClick()
+                register = Forms.frmAktivnosti
+                register.btnNov.PerformClick()
+                Assert.Equal("5501", register.txtKluc.Text)
+            End Sub)
+        AddChangeDelete(register, "5501", "dAktivnosti", "aktSifra", "aktIme", "aktStatus")
+    End Sub
+
+    <Fact>
+    Public Sub LocationsAreAddedChangedAndDeleted()
+        Dim register As frmLokacii = Nothing
+        Run(Sub()
+                Forms.frmGlavna.MeniGoreAdminLokacii.PerformClick()
+                register = Forms.frmLokacii
+                register.btnNov.PerformClick()
+                Assert.Equal("3", register.txtKluc.Text)
+            End Sub)
+        AddChangeDelete(register, "3", "dLokacii", "lokKluc", "lokIme", "lokStatus")
+    End Sub
+
+    <Fact>
+    Public Sub ProjectsTakeTheNextKeyOfTheirRangeAndAreChangedAndDeleted()
+        Dim register As frmProekti = Nothing
+        Run(Sub()
+                Forms.frmGlavna.MeniGoreAdminProekti.PerformClick()
+                register = Forms.frmProekti
+                register.btnNov.PerformClick()
+                register.cmbSifraSto.SelectedIndex = 2
+                Assert.Equal("2002", register.txtKluc.Text)
+                register.txtSifra.Text = "P-2002"
+            End Sub)
+        AddChangeDelete(register, "P-2002", "dProekti", "proSifra", "proIme", "proStatus")
+        Run(Sub()
+                register.cmbBaraj.SelectedIndex = 0
+                register.txtBaraj.Text = "2001"
+                register.btnBaraj.PerformClick()
+                Assert.Equal({"P-2001|Мост"}, Texts(register.gridBaza))
+                Choose(register.gridBaza, "P-2001")
+                Assert.Equal("2001", register.txtKluc.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LookupNarrowsByTypingAndEnterPutsTheChoiceIntoTheList()
+        Run(Sub()
+                Forms.frmGlavna.ПериодиченПрегледToolStripMenuItem.PerformClick()
+                Dim review = Forms.frmPeriodicenPregled
+                review.btnProekt.PerformClick()
+                Dim lookup = Forms.frmPrikazSifrarnik
+                lookup.txtPrebaraj.Text = "мо"
+                Assert.Equal({"2001|P-2001|Мост"}, Texts(lookup.gridBaza))
+                lookup.gridBaza.CurrentCell = lookup.gridBaza.Rows(0).Cells(0)
+                ' Enter in the search box moves to the list; Enter there picks.
+                Raise(lookup, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Raise(lookup.txtPrebaraj, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Assert.True(lookup.Visible)
+                Raise(lookup, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Assert.Equal(2001, CInt(review.cmbProekt.SelectedValue))
+                Assert.False(lookup.Visible)
+
+                Raise(review.cmbVraboten, "OnKeyDown", New KeyEventArgs(Keys.F2))
+                lookup = Forms.frmPrikazSifrarnik
+                lookup.txtPrebaraj.Text = "Ив"
+                Assert.Equal({"3|Иван Иванов"}, Texts(lookup.gridBaza))
+                lookup.gridBaza.CurrentCell = lookup.gridBaza.Rows(0).Cells(0)
+                lookup.btnOdberi.PerformClick()
+                Assert.Equal(3, CInt(review.cmbVraboten.SelectedValue))
             End Sub)
     End Sub
 End Class
