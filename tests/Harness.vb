@@ -52,7 +52,8 @@ Friend Module Ui
     End Sub
 
     ' Runs the action on the UI thread and answers each message box it opens; gives back their texts.
-    Public Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
+    ' A folder dialog is answered with the given folder.
+    Public Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal folder As String = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Run(Sub()
                 Dim timer As New Windows.Forms.Timer With {.Interval = 150}
@@ -61,6 +62,11 @@ Friend Module Ui
                                                Dim field = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                                texts.Add(CStr(field.GetValue(box)))
                                                box.DialogResult = answer
+                                           Next
+                                           For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "DialogForm").ToList()
+                                               Dim owner = CType(dialog.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), FolderBrowserDialog)
+                                               owner.SelectedPath = folder
+                                               dialog.DialogResult = DialogResult.OK
                                            Next
                                        End Sub
                 timer.Start()
