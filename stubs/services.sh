@@ -49,3 +49,21 @@ fi
 # The updater stand-in where Mono looks for C:\Pelvovex\FenbeniaVremeAdm\ProgramUpdateAdm.exe.
 mkdir -p /Pelvovex/FenbeniaVremeAdm
 install -m 755 "$root/stubs/updater/ProgramUpdateAdm.exe" /Pelvovex/FenbeniaVremeAdm/ProgramUpdateAdm.exe
+
+# The mail server stand-in on 127.0.0.1:587 with STARTTLS (a certificate for smtp.gmail.com that this
+# machine and Mono trust), keeping each message it receives in .run/mail.
+if ! listening 587; then
+  if [ ! -f "$run/smtp.crt" ]; then
+    openssl req -x509 -newkey rsa:2048 -nodes -days 3650 -subj "/CN=smtp.gmail.com" \
+      -addext "subjectAltName=DNS:smtp.gmail.com" -keyout "$run/smtp.key" -out "$run/smtp.crt" 2>/dev/null
+  fi
+  if ! cmp -s "$run/smtp.crt" /usr/local/share/ca-certificates/cybelio-smtp.crt; then
+    cp "$run/smtp.crt" /usr/local/share/ca-certificates/cybelio-smtp.crt
+    update-ca-certificates >/dev/null 2>&1
+    cert-sync /etc/ssl/certs/ca-certificates.crt >/dev/null
+  fi
+  dotnet build "$root/stubs/SmtpServer/SmtpServer.vbproj" -nologo -v q -o "$run/smtpserver" >/dev/null
+  OPENSSL_CONF="$root/stubs/SmtpServer/openssl.cnf" setsid nohup dotnet "$run/smtpserver/SmtpServer.dll" \
+    --cert "$run/smtp.crt" --key "$run/smtp.key" --mail "$run/mail" > "$run/smtp.log" 2>&1 &
+  wait_port 587
+fi

@@ -53,7 +53,8 @@ Friend Module Ui
 
     ' Runs the action on the UI thread and answers each message box it opens; gives back their texts.
     ' A folder dialog is answered with the given folder.
-    Public Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal folder As String = Nothing) As List(Of String)
+    ' An input box (a plain Form with a TextBox under Mono) is answered with input; its text is given back as "input: <offered text>".
+    Public Function Answering(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK, Optional ByVal folder As String = Nothing, Optional ByVal input As String = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Run(Sub()
                 Dim timer As New Windows.Forms.Timer With {.Interval = 150}
@@ -62,6 +63,12 @@ Friend Module Ui
                                                Dim field = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                                texts.Add(CStr(field.GetValue(box)))
                                                box.DialogResult = answer
+                                           Next
+                                           For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType() Is GetType(Form) AndAlso f.Modal).ToList()
+                                               Dim field = box.Controls.OfType(Of TextBox)().Single()
+                                               texts.Add("input: " & field.Text)
+                                               field.Text = input
+                                               box.DialogResult = DialogResult.OK
                                            Next
                                            For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "DialogForm").ToList()
                                                Dim owner = CType(dialog.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog), FolderBrowserDialog)
@@ -192,4 +199,31 @@ Friend Module Repo
             Return folder
         End Get
     End Property
+End Module
+
+Friend Module Mail
+    ' The messages the mail server stand-in kept (.run/mail), oldest first, as recipient, subject and body.
+    Public Function Received() As List(Of String())
+        Dim folder = IO.Path.Combine(Repo.Root, ".run", "mail")
+        Return IO.Directory.GetFiles(folder, "*.eml").OrderBy(Function(f) f).Select(AddressOf Parse).ToList()
+    End Function
+
+    Private Function Parse(ByVal file As String) As String()
+        Dim message = IO.File.ReadAllText(file)
+        Dim split = message.IndexOf(vbCrLf & vbCrLf)
+        Dim headers = message.Substring(0, split).Replace(vbCrLf & " ", " ").Split({vbCrLf}, StringSplitOptions.None)
+        Dim header = Function(name As String) headers.First(Function(h) h.StartsWith(name & ": ")).Substring(name.Length + 2)
+        Dim body = message.Substring(split + 4)
+        If header("Content-Transfer-Encoding") = "base64" Then body = Text.Encoding.UTF8.GetString(Convert.FromBase64String(body))
+        Return {header("To"), Decode(header("Subject")), body}
+    End Function
+
+    ' RFC 2047 encoded words, as Mono writes a non-ASCII subject (Q or B encoding, UTF-8).
+    Private Function Decode(ByVal value As String) As String
+        Return Text.RegularExpressions.Regex.Replace(value, "=\?utf-8\?([QB])\?(.*?)\?=\s*", Function(m)
+            If m.Groups(1).Value = "B" Then Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(m.Groups(2).Value))
+            Dim bytes = Text.RegularExpressions.Regex.Matches(m.Groups(2).Value.Replace("_", " "), "=([0-9A-F]{2})|.").Cast(Of Text.RegularExpressions.Match)().Select(Function(c) If(c.Groups(1).Success, Convert.ToByte(c.Groups(1).Value, 16), CByte(AscW(c.Value))))
+            Return Text.Encoding.UTF8.GetString(bytes.ToArray())
+        End Function, Text.RegularExpressions.RegexOptions.IgnoreCase)
+    End Function
 End Module

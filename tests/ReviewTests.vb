@@ -107,4 +107,27 @@ Public Class ReviewTests
                 Assert.Equal("crPregledPeriodicen.rpt 1", Printed(individual.btnPeriodicen))
             End Sub)
     End Sub
+
+    <Fact>
+    Public Sub DayAndPeriodAreMailedToTheTypedAddress()
+        Dim individual = OpenIndividual(2)
+        Dim before = Mail.Received().Count
+        Dim day = Month.AddDays(2)
+        Dim asked = Answering(Sub()
+                                  individual.gridBaza.CurrentCell = individual.gridBaza.Rows(0).Cells(1)
+                                  individual.btnEmail.PerformClick()
+                              End Sub, input:="sef@example.com")
+        asked.AddRange(Answering(Sub() individual.btnEmailPeriod.PerformClick(), input:=""))
+        Assert.Equal("input: sef@example.com", asked.Last())
+
+        Dim sent = Mail.Received().Skip(before).ToList()
+        Assert.Equal(2, sent.Count)
+        Assert.Equal({"sef@example.com", "DNIZ_" & day.ToString("dd.MM.yyyy") & " Ана Петрова"}, sent(0).Take(2))
+        Assert.StartsWith("Дневен извештај за: " & day.ToString("dd.MM.yyyy") & " Ана Петрова" & vbCrLf & vbCrLf & "1. од: 08:00 до: 12:15 проект: P-1 активност:  Редовна работа час: 04:15", sent(0)(2))
+        Assert.Contains("3. од: 12:45 до: 16:30", sent(0)(2))
+        Assert.Equal("sef@example.com", sent(1)(0))
+        Assert.StartsWith("Периодичен извештај од: ", sent(1)(1))
+        Assert.Contains("Дневен извештај за ден: " & day.ToString("dd.MM.yyyy"), sent(1)(2))
+        Assert.Contains("Дневен извештај за ден: " & day.AddDays(1).ToString("dd.MM.yyyy"), sent(1)(2))
+    End Sub
 End Class
