@@ -60,6 +60,12 @@ Public Class ReviewTests
         Assert.Equal({"08:00", "08:00", "16:00", "00:30", "08:00", "1", "0"}, ana.ItemArray.Select(Function(v) v.ToString()))
         Dim ivan = Db.Query("SELECT mesDen5, mesBol FROM dMesecna WHERE mesKluc = 3 AND mesMesec = " & Month.Month).Rows(0)
         Assert.Equal({"08:00", "1"}, ivan.ItemArray.Select(Function(v) v.ToString()))
+
+        Run(Sub()
+                monthly.cmbVraboten.SelectedValue = 3
+                monthly.btnPrikazi.PerformClick()
+                Assert.Equal({"3|Иван|08:00"}, Cells(monthly.gridBaza, 0, 1, 7))
+            End Sub)
     End Sub
 
     <Fact>
@@ -129,5 +135,59 @@ Public Class ReviewTests
         Assert.StartsWith("Периодичен извештај од: ", sent(1)(1))
         Assert.Contains("Дневен извештај за ден: " & day.ToString("dd.MM.yyyy"), sent(1)(2))
         Assert.Contains("Дневен извештај за ден: " & day.AddDays(1).ToString("dd.MM.yyyy"), sent(1)(2))
+    End Sub
+
+    Private Shared Function Cells(ByVal grid As DataGridView, ByVal ParamArray columns As Integer()) As List(Of String)
+        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", columns.Select(Function(c) r.Cells(c).Value.ToString()))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub PeriodicReviewFiltersSortsCountsAndShowsEntries()
+        Run(Sub()
+                Forms.frmGlavna.ПериодиченПрегледToolStripMenuItem.PerformClick()
+                Dim review = Forms.frmPeriodicenPregled
+                review.cmbPeriod.SelectedIndex = 3
+                review.txtDataOd.Value = Month.AddDays(10)
+                review.btnPrikazi.PerformClick()
+                Dim d = Function(n As Integer) CStr(Month.AddDays(n))
+                Assert.Equal({d(4) & "|3|8 часови и 0 минути", d(3) & "|2|8 часови и 0 минути", d(2) & "|2|8 часови и 0 минути"}, Cells(review.gridBaza, 1, 2, 4))
+                Assert.Equal({"Број на вработени: 2", "Број на активности: 4", "Број на проекти: 2", "Вкупно изработени: 24 часови и 30 минути"},
+                             {review.lblVraboteni.Text, review.lblAktivnosti.Text, review.lblProekti.Text, review.lblvreme.Text})
+
+                review.rbVraboten.Checked = True
+                review.btnPrikazi.PerformClick()
+                Assert.Equal("3", Cells(review.gridBaza, 2).First())
+
+                review.cmbAktivnost.SelectedValue = 5100
+                review.btnPrikazi.PerformClick()
+                Assert.Equal({d(3)}, Cells(review.gridBaza, 1))
+                review.cmbAktivnost.SelectedValue = 0
+
+                review.cmbPeriod.SelectedIndex = 4
+                review.txtDataOd.Value = Month.AddDays(2)
+                review.txtDataDo.Value = Month.AddDays(3)
+                review.cmbVraboten.SelectedValue = 2
+                review.btnPrikazi.PerformClick()
+                Assert.Equal({d(2), d(3)}, Cells(review.gridBaza, 1).OrderBy(Function(x) CDate(x)))
+                review.gridBaza.CurrentCell = review.gridBaza.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(1).Value.ToString() = d(2)).Cells(1)
+                Assert.Equal({"1|04|15", "2|00|30", "3|03|45"}, Cells(review.gridBaza1, 0, 10, 11).Select(Function(x) String.Join("|", x.Split("|"c).Select(Function(v, i) If(i = 0, v, CInt(v).ToString("00"))))))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ActivityReviewListsActivitiesAndDrillsDown()
+        Run(Sub()
+                Forms.frmGlavna.НеделенПрегледToolStripMenuItem.PerformClick()
+                Dim review = Forms.frmPregledAktivnosti
+                review.cmbPeriod.SelectedIndex = 3
+                review.txtDataOd.Value = Month.AddDays(10)
+                review.btnPrikazi.PerformClick()
+                Assert.Equal({"1000|Редовна работа|1|1|8 часови и 0 минути", "2000|Пауза|1|1|0 часови и 30 минути", "5100|Годишен одмор|1|1|8 часови и 0 минути", "5200|Боледување|1|1|8 часови и 0 минути"},
+                             Cells(review.gridBaza, 1, 2, 3, 4, 5).OrderBy(Function(x) x))
+                review.gridBaza.CurrentCell = review.gridBaza.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(1).Value.ToString() = "1000").Cells(1)
+                Assert.Equal({"2|Ана Петрова"}, Cells(review.gridBaza1, 1, 2))
+                review.gridBaza1.CurrentCell = review.gridBaza1.Rows(0).Cells(0)
+                Assert.Equal({"1", "3"}, Cells(review.GridBaza2, 0))
+            End Sub)
     End Sub
 End Class
