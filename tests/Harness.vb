@@ -97,10 +97,6 @@ Friend Module Ui
         Return owner.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(owner)
     End Function
 
-    ' Lets the UI thread handle what the code queued (shown forms, their Load events).
-    Public Sub Pump()
-        Run(Sub() Application.DoEvents())
-    End Sub
 End Module
 
 Friend Module Db
