@@ -20,14 +20,16 @@ if ! locale -a | grep -qi '^mk_MK.utf8$'; then
   locale-gen >/dev/null
 fi
 
-# PostgreSQL on 127.0.0.1:5433, its data in .run/pgdata.
+# PostgreSQL on 127.0.0.1:5433, its data in a folder of this checkout's under /var/tmp (the
+# checkout itself may be out of the postgres user's reach).
 pgbin=$(ls -d /usr/lib/postgresql/*/bin | sort -V | tail -n 1)
+pgdata="/var/tmp/cybelio-pg-$(echo "$root" | md5sum | cut -c1-8)"
 if ! listening 5433; then
-  if [ ! -f "$run/pgdata/PG_VERSION" ]; then
-    mkdir -p "$run/pgdata" && chown postgres "$run/pgdata"
-    runuser -u postgres -- "$pgbin/initdb" -D "$run/pgdata" -U postgres --auth=trust >/dev/null
+  if [ ! -f "$pgdata/PG_VERSION" ]; then
+    mkdir -p "$pgdata" && chown postgres "$pgdata"
+    runuser -u postgres -- "$pgbin/initdb" -D "$pgdata" -U postgres --auth=trust >/dev/null
   fi
-  runuser -u postgres -- "$pgbin/pg_ctl" -D "$run/pgdata" -o "-h 127.0.0.1 -p 5433 -k /tmp" -l "$run/pgdata/log" start >/dev/null
+  runuser -u postgres -- "$pgbin/pg_ctl" -D "$pgdata" -o "-h 127.0.0.1 -p 5433 -k /tmp" -l "$pgdata/log" start >/dev/null
   wait_port 5433
 fi
 
