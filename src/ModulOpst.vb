@@ -384,6 +384,23 @@ Module ModulOpst
             barajGridAktivnost()
         End If
     End Sub
+    ' Opens the lookup for a list, filled with employees (1), projects (2) or activities (3), as the
+    ' "..." buttons and F2 of the entry and review forms open it.
+    Public Sub OtvoriSifrarnik(ByVal lista As ComboBox, ByVal koj As Integer)
+        ComboBoxPrenos = lista
+        frmPrikazSifrarnik.Close()
+        frmPrikazSifrarnik.MdiParent = frmGlavna
+        frmPrikazSifrarnik.Show()
+        If koj = 1 Then
+            PopolniGridVraboteni()
+        ElseIf koj = 2 Then
+            PopolniGridProekti()
+        Else
+            PopolniGridAktivnosti()
+        End If
+        Prebaraj = koj
+    End Sub
+
     Public Sub PopolniGridVraboteni()
 
         Dim conDelEdinici As New SqlClient.SqlConnection

@@ -207,15 +207,6 @@ Public Class frmPregledProekti
         frmPreglediCr.Show()
     End Sub
 
-    Private Sub OtvoriSifrarnik(ByVal Lista As ComboBox, ByVal Koj As Integer)
-        ComboBoxPrenos = Lista
-        frmPrikazSifrarnik.Close()
-        frmPrikazSifrarnik.MdiParent = frmGlavna
-        frmPrikazSifrarnik.Show()
-        If Koj = 1 Then PopolniGridVraboteni() Else PopolniGridProekti()
-        Prebaraj = Koj
-    End Sub
-
     Private Sub Listi_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbVraboten.KeyDown, cmbProekt.KeyDown
         If e.KeyCode = Keys.F2 Then OtvoriSifrarnik(sender, If(sender Is cmbVraboten, 1, 2))
     End Sub

@@ -40,22 +40,6 @@ Public Class frmRabotnoVreme
         If e.KeyCode = Keys.Enter Then Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
     End Sub
 
-    ' Opens the lookup for the list; Prebaraj tells it what to search (1 employees, 2 projects, 3 activities).
-    Private Sub OtvoriSifrarnik(ByVal lista As ComboBox, ByVal koj As Integer)
-        ComboBoxPrenos = lista
-        frmPrikazSifrarnik.Close()
-        frmPrikazSifrarnik.MdiParent = frmGlavna
-        frmPrikazSifrarnik.Show()
-        If koj = 1 Then
-            PopolniGridVraboteni()
-        ElseIf koj = 2 Then
-            PopolniGridProekti()
-        Else
-            PopolniGridAktivnosti()
-        End If
-        Prebaraj = koj
-    End Sub
-
     Private Sub Listi_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbVraboten.KeyDown, cmbProekt.KeyDown, cmbAktivnost.KeyDown
         If e.KeyCode = Keys.F2 Then
             OtvoriSifrarnik(sender, If(sender Is cmbVraboten, 1, If(sender Is cmbProekt, 2, 3)))

@@ -14,10 +14,6 @@ Public Class RegisterTests
         CloseAll()
     End Sub
 
-    Private Shared Function Texts(ByVal grid As DataGridView) As List(Of String)
-        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value.ToString()))).ToList()
-    End Function
-
     Private Shared Sub Choose(ByVal grid As DataGridView, ByVal first As String)
         grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells(0).Value.ToString() = first).Cells(0)
     End Sub
@@ -27,11 +23,11 @@ Public Class RegisterTests
         Run(Sub()
                 Forms.frmGlavna.MeniGoreAdmin.PerformClick()
                 Dim register = Forms.frmVraboteni
-                Assert.Equal({"1|Администратор Систем", "2|Ана Петрова", "3|Иван Иванов"}, Texts(register.gridBaza).OrderBy(Function(t) t))
+                Assert.Equal({"1|Администратор Систем", "2|Ана Петрова", "3|Иван Иванов"}, Cells(register.gridBaza).OrderBy(Function(t) t))
                 For Each search In {Tuple.Create(1, "Ив", "3|Иван Иванов"), Tuple.Create(2, "Пет", "2|Петрова Ана"), Tuple.Create(0, "3", "3|Иван Иванов")}
                     register.cmbBaraj.SelectedIndex = search.Item1
                     register.txtBaraj.Text = search.Item2
-                    Assert.Equal({search.Item3}, Texts(register.gridBaza))
+                    Assert.Equal({search.Item3}, Cells(register.gridBaza))
                 Next
 
                 register.txtBaraj.Text = ""
@@ -78,10 +74,10 @@ Public Class RegisterTests
                 grants.Button1.PerformClick()
                 grants.cmbLokacija.SelectedValue = 1
                 grants.Button1.PerformClick()
-                Assert.Equal({"0|2", "1|1"}, Texts(grants.gridBaza))
+                Assert.Equal({"0|2", "1|1"}, Cells(grants.gridBaza))
                 grants.gridBaza.CurrentCell = grants.gridBaza.Rows(1).Cells(0)
                 grants.Button2.PerformClick()
-                Assert.Equal({"0|2"}, Texts(grants.gridBaza))
+                Assert.Equal({"0|2"}, Cells(grants.gridBaza))
             End Sub)
         CloseAll()
         StartAndLogIn("sef", "sef")
@@ -103,7 +99,7 @@ Public Class RegisterTests
                 Dim grants = Forms.frmPrivilegijaDelEdinica
                 grants.cmbDelEdinica.SelectedValue = 2
                 grants.Button1.PerformClick()
-                Assert.Equal({"0|2"}, Texts(grants.gridBaza))
+                Assert.Equal({"0|2"}, Cells(grants.gridBaza))
             End Sub)
         CloseAll()
         StartAndLogIn("sef", "sef")
@@ -189,7 +185,7 @@ Public Class RegisterTests
                 register.cmbBaraj.SelectedIndex = 0
                 register.txtBaraj.Text = "2001"
                 register.btnBaraj.PerformClick()
-                Assert.Equal({"P-2001|Мост"}, Texts(register.gridBaza))
+                Assert.Equal({"P-2001|Мост"}, Cells(register.gridBaza))
                 Choose(register.gridBaza, "P-2001")
                 Assert.Equal("2001", register.txtKluc.Text)
             End Sub)
@@ -203,7 +199,7 @@ Public Class RegisterTests
                 review.btnProekt.PerformClick()
                 Dim lookup = Forms.frmPrikazSifrarnik
                 lookup.txtPrebaraj.Text = "мо"
-                Assert.Equal({"2001|P-2001|Мост"}, Texts(lookup.gridBaza))
+                Assert.Equal({"2001|P-2001|Мост"}, Cells(lookup.gridBaza))
                 lookup.gridBaza.CurrentCell = lookup.gridBaza.Rows(0).Cells(0)
                 ' Enter in the search box moves to the list; Enter there picks.
                 Raise(lookup, "OnKeyDown", New KeyEventArgs(Keys.Enter))
@@ -216,7 +212,7 @@ Public Class RegisterTests
                 Raise(review.cmbVraboten, "OnKeyDown", New KeyEventArgs(Keys.F2))
                 lookup = Forms.frmPrikazSifrarnik
                 lookup.txtPrebaraj.Text = "Ив"
-                Assert.Equal({"3|Иван Иванов"}, Texts(lookup.gridBaza))
+                Assert.Equal({"3|Иван Иванов"}, Cells(lookup.gridBaza))
                 lookup.gridBaza.CurrentCell = lookup.gridBaza.Rows(0).Cells(0)
                 lookup.btnOdberi.PerformClick()
                 Assert.Equal(3, CInt(review.cmbVraboten.SelectedValue))

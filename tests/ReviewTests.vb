@@ -137,10 +137,6 @@ Public Class ReviewTests
         Assert.Contains("Дневен извештај за ден: " & day.AddDays(1).ToString("dd.MM.yyyy"), sent(1)(2))
     End Sub
 
-    Private Shared Function Cells(ByVal grid As DataGridView, ByVal ParamArray columns As Integer()) As List(Of String)
-        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", columns.Select(Function(c) r.Cells(c).Value.ToString()))).ToList()
-    End Function
-
     <Fact>
     Public Sub PeriodicReviewFiltersSortsCountsAndShowsEntries()
         Run(Sub()
