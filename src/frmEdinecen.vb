@@ -262,12 +262,12 @@ Public Class frmEdinecen
                 ' This runs two extra queries for each listed day.
                 PrikaziVkVreme()
 
-                ' Each cell holds a DataColumn whose name is the shown text.
+                ' Each cell holds the shown text.
                 ' Cells(1).Value.ToString later returns that date text, and it is turned back into
                 ' a Date in OdGridData, so the date goes through the current culture's format in
                 ' both directions.
-                gridBaza.Rows.Add(New DataColumn(BrojGrid), New DataColumn(Den), New DataColumn(Den1), _
-                 New DataColumn(VkVreme), New DataColumn(OdobrenoStr))
+                gridBaza.Rows.Add(BrojGrid, CStr(Den), Den1, _
+                 VkVreme, OdobrenoStr)
                 BrojGrid = BrojGrid + 1
 
 
@@ -547,8 +547,8 @@ Public Class frmEdinecen
                 PrikaziVkVremeProekt()
 
 
-                gridProekti.Rows.Add(New DataColumn(BrojGrid), New DataColumn(NajdeProektIme), New DataColumn(BrDenEdenProekt), _
-                 New DataColumn(VkVreme))
+                gridProekti.Rows.Add(BrojGrid, NajdeProektIme, BrDenEdenProekt, _
+                 VkVreme)
                 BrojGrid = BrojGrid + 1
 
 
@@ -1076,7 +1076,7 @@ Public Class frmEdinecen
                 BrojDenoviEdnaAktivnost()
                 PrikaziVkVremeAktivnost()
 
-                gridAktivnosti.Rows.Add(New DataColumn(BrojGrid), New DataColumn(NajdeAktivnostIme), New DataColumn(BrDenEdnaAktivnost), New DataColumn(VkVreme))
+                gridAktivnosti.Rows.Add(BrojGrid, NajdeAktivnostIme, BrDenEdnaAktivnost, VkVreme)
                 BrojGrid = BrojGrid + 1
 
 

@@ -248,15 +248,15 @@ Public Class frmMesecenPregled
 
 
                 Dim row As DataGridViewRowCollection = gridBaza.Rows
-                ' Each cell holds a DataColumn named after the value, so the grid shows that text.
+                ' Each cell holds the value, so the grid shows its text.
                 ' Cells(i).Value.ToString returns it too, and gridBaza_DoubleClick relies on that.
-                row.Add(New DataColumn(Dosie), New DataColumn(Ime), New DataColumn(Prezime), _
-                        New DataColumn(Den1), New DataColumn(Den2), New DataColumn(Den3), New DataColumn(Den4), New DataColumn(Den5), New DataColumn(Den6), _
-                        New DataColumn(Den7), New DataColumn(Den8), New DataColumn(Den9), New DataColumn(Den10), New DataColumn(Den11), New DataColumn(Den12), New DataColumn(Den13), _
-                        New DataColumn(Den14), New DataColumn(Den15), New DataColumn(Den16), New DataColumn(Den17), New DataColumn(Den18), New DataColumn(Den19), New DataColumn(Den20), _
-                        New DataColumn(Den21), New DataColumn(Den22), New DataColumn(Den23), New DataColumn(Den24), New DataColumn(Den25), New DataColumn(Den26), New DataColumn(Den27), _
-                        New DataColumn(Den28), New DataColumn(Den29), New DataColumn(Den30), New DataColumn(Den31), New DataColumn(Den32), New DataColumn(Den33), New DataColumn(Den34), _
-                        New DataColumn(Den35), New DataColumn(Den36), New DataColumn(Den37), New DataColumn(Den38), New DataColumn(Den39), New DataColumn(Den40))
+                row.Add(Dosie, Ime, Prezime, _
+                        Den1, Den2, Den3, Den4, Den5, Den6, _
+                        Den7, Den8, Den9, Den10, Den11, Den12, Den13, _
+                        Den14, Den15, Den16, Den17, Den18, Den19, Den20, _
+                        Den21, Den22, Den23, Den24, Den25, Den26, Den27, _
+                        Den28, Den29, Den30, Den31, Den32, Den33, Den34, _
+                        Den35, Den36, Den37, Den38, Den39, Den40)
 
             End While
         End If

@@ -566,11 +566,10 @@ Public Class frmPeriodicenPregled
                 ' VkVreme and VkBrojAktivnosti.
                 Call PrikaziVkVreme()
                 Call KolkuAktivnosti()
-                ' Each cell holds a DataColumn whose name is the value's text, so the grid shows
-                ' that text. PopolniGrid1 reads the day and dossier back from cells 1 and 2
-                ' through Value.ToString, so this cell layout and column order must stay in step
-                ' with it.
-                gridBaza.Rows.Add(New DataColumn(RedenBroj), New DataColumn(Den), New DataColumn(ZaDosie), New DataColumn(DosieImePrezime), New DataColumn(VkVreme), New DataColumn(VkBrojAktivnosti), New DataColumn(OdobrenoStr))
+                ' Each cell holds the value, so the grid shows its text. PopolniGrid1 reads the day
+                ' and dossier back from cells 1 and 2 through Value.ToString, so this cell layout and
+                ' column order must stay in step with it.
+                gridBaza.Rows.Add(RedenBroj, CStr(Den), ZaDosie, DosieImePrezime, VkVreme, VkBrojAktivnosti, OdobrenoStr)
                 RedenBroj = RedenBroj + 1
 
             Loop

@@ -280,10 +280,9 @@ Public Class frmPregledAktivnosti
 
                 PrikaziVkVreme()
                 With gridBaza
-                    ' Each cell value is a DataColumn. Its ToString returns the name passed here,
-                    ' so PopolniGrid1 can still read the activity code back from column 1 with
-                    ' ToString and CInt.
-                    .Rows.Add(New DataColumn(CStr(RedBroj)), New DataColumn(CStr(NajdeAktivnost)), New DataColumn(NajdeAktivnostime), New DataColumn(CStr(BrVrabEdnaAktivnost)), New DataColumn(CStr(BrDenEdnaAktivnost)), New DataColumn(VkVreme))
+                    ' Each cell value is the text passed here, so PopolniGrid1 can read the activity
+                    ' code back from column 1 with ToString and CInt.
+                    .Rows.Add(CStr(RedBroj), CStr(NajdeAktivnost), NajdeAktivnostime, CStr(BrVrabEdnaAktivnost), CStr(BrDenEdnaAktivnost), VkVreme)
                     RedBroj = RedBroj + 1
                     'Вклучуваме печатење и го пишуваме во Print Табелата
                     SqlConn1 = New SqlConnection()

@@ -92,10 +92,10 @@ Friend Module Ui
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {If(args, EventArgs.Empty)})
     End Sub
 
-    ' The grid's rows as text, the given columns (all when none are given) joined with "|".
+    ' The grid's rows as the user sees them, the given columns (all when none are given) joined with "|".
     Public Function Cells(ByVal grid As DataGridView, ByVal ParamArray columns As Integer()) As List(Of String)
         Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|",
-            If(columns.Length = 0, Enumerable.Range(0, r.Cells.Count).ToArray(), columns).Select(Function(c) r.Cells(c).Value.ToString()))).ToList()
+            If(columns.Length = 0, Enumerable.Range(0, r.Cells.Count).ToArray(), columns).Select(Function(c) CStr(r.Cells(c).FormattedValue)))).ToList()
     End Function
 
     ' A control of a form by name (controls are Friend, so late binding does not see them).
