@@ -523,16 +523,16 @@ Public Class frmPeriodicenPregled
             sqlSonda = "SELECT DISTINCT vreData, vreDosie, korIme + ' ' + korPrezime AS ImePrezime, vreOdobreno " & _
          " FROM dRabVreme, dKorisnici WHERE vreDosie = korKluc " & _
          " AND " & SQLSelekcija & " AND (" & PrivilegiiDelEdinicaCelTekst & _
-         ") GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & " DESC"
+         ") GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & If(rbAsc.Checked, " ASC", " DESC")
         ElseIf KorisnikPrivilegii = 3 Then
             sqlSonda = "SELECT DISTINCT vreData, vreDosie, korIme + ' ' + korPrezime AS ImePrezime, vreOdobreno " & _
         " FROM dRabVreme, dKorisnici WHERE vreDosie = korKluc " & _
         " AND " & SQLSelekcija & " AND (" & PrivilegiiLokaciiCelTekst & _
-        ") GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & " DESC"
+        ") GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & If(rbAsc.Checked, " ASC", " DESC")
         Else
             sqlSonda = "SELECT DISTINCT vreData, vreDosie, korIme + ' ' + korPrezime AS ImePrezime, vreOdobreno " & _
           " FROM dRabVreme, dKorisnici WHERE vreDosie = korKluc " & _
-          " AND " & SQLSelekcija & " GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & " DESC"
+          " AND " & SQLSelekcija & " GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & If(rbAsc.Checked, " ASC", " DESC")
         End If
 
         scmd.CommandText = sqlSonda
@@ -815,14 +815,13 @@ Public Class frmPeriodicenPregled
                            "AND vreData >= '" & Format(DataOd, "yyyy/MM/dd") & "' AND vreData <='" & Format(DataDo, "yyyy/MM/dd") & "'"
 
         ElseIf cmbPeriod.SelectedIndex = 3 Then
-            ' Month view compares only the month number of DataOd. The year is not part of the
-            ' condition, so the same month of every year matches.
+            ' Month view compares the month and the year of DataOd.
             SQLSelekcija = "vreDosie >= '" & OdbranKorisnikOd & "' AND vreDosie <='" & OdbranKorisnikDo & "' " & _
                            "AND vreAktivnost >= '" & OdbranaAktivnostOd & "' AND vreAktivnost <='" & OdbranaAktivnostDo & "' " & _
                            "AND vreProekt >= '" & OdbranProektOd & "' AND vreProekt <='" & OdbranProektDo & "'" & _
                            "AND vreLokacija >= '" & OdbranaLokacijaOd & "' AND vreLokacija <='" & OdbranaLokacijaDo & "' " & _
                            "AND vreOdobreno >= '" & OdbranaVerifikacijaOd & "' AND vreOdobreno <='" & OdbranaVerifikacijaDo & "' " & _
-                           "AND MONTH(vreData) = '" & Format(DataOd, "MM") & "'"
+                           "AND MONTH(vreData) = '" & Format(DataOd, "MM") & "' AND YEAR(vreData) = '" & Format(DataOd, "yyyy") & "'"
 
         Else
             SQLSelekcija = "vreDosie >= '" & OdbranKorisnikOd & "' AND vreDosie <='" & OdbranKorisnikDo & "' " & _

@@ -139,6 +139,7 @@ Public Class ReviewTests
 
     <Fact>
     Public Sub PeriodicReviewFiltersSortsCountsAndShowsEntries()
+        Db.AddEntry(3, Month.AddYears(-1).AddDays(4), 1, "08:00", "16:00", activity:=5300)
         Run(Sub()
                 Forms.frmGlavna.ПериодиченПрегледToolStripMenuItem.PerformClick()
                 Dim review = Forms.frmPeriodicenPregled
@@ -153,6 +154,9 @@ Public Class ReviewTests
                 review.rbVraboten.Checked = True
                 review.btnPrikazi.PerformClick()
                 Assert.Equal("3", Cells(review.gridBaza, 2).First())
+                review.rbAsc.Checked = True
+                review.btnPrikazi.PerformClick()
+                Assert.Equal("2", Cells(review.gridBaza, 2).First())
 
                 review.cmbAktivnost.SelectedValue = 5100
                 review.btnPrikazi.PerformClick()
@@ -172,6 +176,7 @@ Public Class ReviewTests
 
     <Fact>
     Public Sub ActivityReviewListsActivitiesAndDrillsDown()
+        Db.AddEntry(3, Month.AddYears(-1).AddDays(4), 1, "08:00", "16:00", activity:=5300)
         Run(Sub()
                 Forms.frmGlavna.НеделенПрегледToolStripMenuItem.PerformClick()
                 Dim review = Forms.frmPregledAktivnosti
