@@ -58,12 +58,14 @@ Public Class frmEdinecen
 
     Private Sub frmEdinecen_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Both dates get a value before SelectedIndex is set, because setting it raises
-        ' cmbPeriod_SelectedIndexChanged, which reads DataOd.
-        DataOd = Now.Date
-        DataDo = Now.Date
+        ' cmbPeriod_SelectedIndexChanged, which reads DataOd. They start at the month the review
+        ' was opened for, which the month picker then shows.
+        DataOd = DateSerial(EdinecenDataGodina, EdinecenDataMesec, 1)
+        DataDo = DataOd
         Label1.Text = EdinecenDosie & " " & EdinecenIme
         ' Index 1 is month mode ("Месечен"). Index 0 is week mode and index 2 is a free period.
         cmbPeriod.SelectedIndex = 1
+        txtDataOd.Value = DataOd
         PopolniGrid()
         PopolniGridProekti()
         PopolniGridAktivnosti()
@@ -156,19 +158,18 @@ Public Class frmEdinecen
 
     ''' <summary>
     ''' Keeps DataOd in step with the start picker. Only week mode (index 0) moves the end
-    ''' date to start + 6. In the other modes txtDataDo is reset to whatever DataDo already holds.
+    ''' date to start + 6. In the other modes txtDataDo keeps the end date the user chose.
     ''' </summary>
     Private Sub txtDataOd_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDataOd.ValueChanged
         DataOd = txtDataOd.Value
 
         If cmbPeriod.SelectedIndex = 0 Then
 
-            ' txtDataDo has no change handler. An end date typed by the user reaches DataDo only
-            ' when a project or activity helper copies txtDataDo.Value.
+            ' txtDataDo has no change handler. An end date typed by the user reaches DataDo when
+            ' btnPrikazi_Click copies txtDataDo.Value.
             DataDo = DateAdd(DateInterval.Day, 6, DataOd)
+            txtDataDo.Value = DataDo
         End If
-
-        txtDataDo.Value = DataDo
 
     End Sub
 
@@ -820,11 +821,17 @@ Public Class frmEdinecen
     End Sub
 
     ''' <summary>
-    ''' PopolniGrid runs again at the end. The project and activity helpers first copy the pickers
-    ''' into DataOd and DataDo, so the second pass picks up an end date typed into txtDataDo. That
-    ''' copy happens only when at least one project or activity row was found.
+    ''' Both pickers are first copied into DataOd and DataDo; in month mode the month picker also
+    ''' sets the month and year (EdinecenDataMesec, EdinecenDataGodina) that the day list, the
+    ''' summaries and the month print use. PopolniGrid runs again at the end.
     ''' </summary>
     Private Sub btnPrikazi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrikazi.Click
+        DataOd = txtDataOd.Value
+        DataDo = txtDataDo.Value
+        If cmbPeriod.SelectedIndex = 1 Then
+            EdinecenDataMesec = DataOd.Month
+            EdinecenDataGodina = DataOd.Year
+        End If
         PopolniGrid()
         PopolniGridProekti()
         PopolniGridAktivnosti()
@@ -1388,7 +1395,7 @@ Public Class frmEdinecen
                 sat = reader.GetValue(10)
                 min = reader.GetValue(11)
 
-                EdnaAktivnostVoEmail = CStr(BrojEmail) & ". од: " & Format(DataOd, "HH:mm") & " до: " & Format(DataDo, "HH:mm") & " проект: " & NazivProekt & " активност:  " & Aktivnost & " час: " & Format(sat, "00") & ":" & Format(min, "00") & "" & Chr(13) & Chr(10) & "   опис:  " & OpisNaAktivnost & ""
+                EdnaAktivnostVoEmail = CStr(BrojEmail) & ". од: " & Format(DataOd, "HH:mm") & " до: " & Format(DataDo, "HH:mm") & " проект: " & NazivProekt & " активност:  " & Aktivnost & " час: " & Format(sat, "00") & ":" & Format(min, "00") & "" & Chr(13) & Chr(10) & "   опис:  " & OpisNaAktivnost & "" & Chr(13) & Chr(10)
 
                 Tekst = Tekst & EdnaAktivnostVoEmail
                 BrojEmail = BrojEmail + 1

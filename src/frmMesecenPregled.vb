@@ -1508,7 +1508,9 @@ Public Class frmMesecenPregled
         EdinecenDosie = gridBaza.CurrentRow.Cells(0).Value.ToString
         EdinecenIme = gridBaza.CurrentRow.Cells(1).Value.ToString & " " & gridBaza.CurrentRow.Cells(2).Value.ToString
 
-        ' My.Forms gives the default instance, so repeated double-clicks reuse one frmEdinecen.
+        ' An open review is closed first, so each double-click opens a new frmEdinecen for the
+        ' chosen employee and month.
+        My.Forms.frmEdinecen.Close()
         With My.Forms.frmEdinecen
             .MdiParent = My.Forms.frmGlavna
             .WindowState = FormWindowState.Normal

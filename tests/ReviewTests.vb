@@ -78,6 +78,19 @@ Public Class ReviewTests
                 Assert.Equal(3, individual.gridBaza1.Rows.Count)
                 Dim projects = individual.gridProekti.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", {1, 2, 3}.Select(Function(c) r.Cells(c).Value.ToString())))
                 Assert.Equal({"0|1|08:00", "P-1|1|08:30"}, projects.OrderBy(Function(p) p))
+
+                ' In month mode the picker shows the opened month; another month chosen there is shown.
+                Assert.Equal(Month, individual.txtDataOd.Value.Date)
+                individual.txtDataOd.Value = Now.Date
+                individual.btnPrikazi.PerformClick()
+                Assert.Equal({CStr(Now.Date)}, Cells(individual.gridBaza, 1))
+            End Sub)
+
+        ' A second double-click, with the review open, opens it for the other employee.
+        Dim second = OpenIndividual(3)
+        Run(Sub()
+                Assert.Equal("3 Иван Иванов", second.Label1.Text)
+                Assert.Equal({CStr(Month.AddDays(4))}, Cells(second.gridBaza, 1))
             End Sub)
     End Sub
 
@@ -103,13 +116,13 @@ Public Class ReviewTests
                 individual.btnPrikazi.PerformClick()
                 Assert.Equal("crPregledNedelen.rpt 4", Printed(individual.btnPeriodicen))
 
+                ' A free period after a week that ended before it lists the days of the chosen range.
+                individual.txtDataOd.Value = Month.AddDays(-7)
                 individual.cmbPeriod.SelectedIndex = 2
                 individual.txtDataOd.Value = Month.AddDays(3)
-                individual.txtDataDo.Value = Month.AddDays(3)
-                individual.txtDataOd.Value = Month.AddDays(3)
-                Assert.Equal(Month.AddDays(3), individual.txtDataDo.Value.Date)
+                individual.txtDataDo.Value = Month.AddDays(4)
                 individual.btnPrikazi.PerformClick()
-                Assert.Equal(1, individual.gridBaza.Rows.Count)
+                Assert.Equal({CStr(Month.AddDays(3))}, Cells(individual.gridBaza, 1))
                 Assert.Equal("crPregledPeriodicen.rpt 1", Printed(individual.btnPeriodicen))
             End Sub)
     End Sub
@@ -130,6 +143,7 @@ Public Class ReviewTests
         Assert.Equal(2, sent.Count)
         Assert.Equal({"sef@example.com", "DNIZ_" & day.ToString("dd.MM.yyyy") & " Ана Петрова"}, sent(0).Take(2))
         Assert.StartsWith("Дневен извештај за: " & day.ToString("dd.MM.yyyy") & " Ана Петрова" & vbCrLf & vbCrLf & "1. од: 08:00 до: 12:15 проект: P-1 активност:  Редовна работа час: 04:15", sent(0)(2))
+        Assert.Contains("opis" & vbCrLf & "2. од: 12:15", sent(0)(2))
         Assert.Contains("3. од: 12:45 до: 16:30", sent(0)(2))
         Assert.Equal("sef@example.com", sent(1)(0))
         Assert.StartsWith("Периодичен извештај од: ", sent(1)(1))
