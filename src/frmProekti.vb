@@ -21,13 +21,13 @@ Public Class frmProekti
         cmbIzbor.Enabled = False
         gridBaza.SelectionMode = DataGridViewSelectionMode.FullRowSelect
 
+        ' Setting the index raises SelectedIndexChanged, so MaxSifra runs once at load with the
+        ' 1000–9000 range; PopolniPolinja then fills txtKluc with the key of the project shown.
+        cmbSifraSto.SelectedIndex = 0
         PopolniGrid()
         PopolniPolinja()
 
         cmbBaraj.SelectedIndex = 0
-        ' Setting the index raises SelectedIndexChanged, so MaxSifra runs once at load with the
-        ' 1000–9000 range and writes into txtKluc after PopolniPolinja has filled it.
-        cmbSifraSto.SelectedIndex = 0
         cmbSifraSto.Enabled = False
     End Sub
 
@@ -348,9 +348,10 @@ Public Class frmProekti
         ' Otkazi = 1 makes btnIzlez cancel the entry instead of closing the form.
         Otkazi = 1
 
-        ' CistiForma leaves txtKluc alone. The new key comes from MaxSifra once a department is
-        ' chosen.
+        ' CistiForma leaves txtKluc alone. The new key is the next one of the chosen range
+        ' (MaxSifra), and choosing another range takes that range's next key.
         CistiForma()
+        MaxSifra()
         txtSifra.Focus()
 
         cmbSifraSto.Enabled = True
@@ -471,10 +472,9 @@ Public Class frmProekti
 
                 While MyReader.Read()
                     ' An aggregate always returns exactly one row, so HasRows is always True here.
-                    ' When no key lies in the range, the value is DBNull, CDbl throws, and the
-                    ' outer Catch leaves txtKluc unchanged. Example: keys 2001..2045 in range
-                    ' 2000–3000 give 2046.
-                    sifra = CDbl(MyReader.GetValue(0))
+                    ' When no key lies in the range, the value is DBNull and the key is the range's
+                    ' first, SifraOd + 1. Example: keys 2001..2045 in range 2000–3000 give 2046.
+                    sifra = If(IsDBNull(MyReader.GetValue(0)), SifraOd, CDbl(MyReader.GetValue(0)))
                     txtKluc.Text = sifra + 1
                 End While
             Else
@@ -506,12 +506,12 @@ Public Class frmProekti
 
     Private Sub PodgotovkaZaBaraj()
 
-        ' Index 0 searches by key and index 1 by description. Any other index keeps the previous
-        ' column names.
+        ' Index 0 searches by the code the grid shows and index 1 by description. Any other index
+        ' keeps the previous column names.
         If cmbBaraj.SelectedIndex = 0 Then
             prvclen = "proSifra"
             vtorclen = "proIme"
-            kojclen = "proKluc"
+            kojclen = "proSifra"
         ElseIf cmbBaraj.SelectedIndex = 1 Then
             prvclen = "proSifra"
             vtorclen = "proIme"

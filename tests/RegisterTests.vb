@@ -175,17 +175,26 @@ Public Class RegisterTests
         Run(Sub()
                 Forms.frmGlavna.MeniGoreAdminProekti.PerformClick()
                 register = Forms.frmProekti
+                ' The project shown at opening is changed right away.
+                register.txtOpis.Text = "Мост на Вардар"
+                register.btnPromeni.PerformClick()
+                ' The first project of an empty range takes the range's first key, a second new one the next.
                 register.btnNov.PerformClick()
-                register.cmbSifraSto.SelectedIndex = 2
-                Assert.Equal("2002", register.txtKluc.Text)
-                register.txtSifra.Text = "P-2002"
+                register.cmbSifraSto.SelectedIndex = 3
+                Assert.Equal("3001", register.txtKluc.Text)
+                register.txtSifra.Text = "P-3001"
+                register.btnPromeni.PerformClick()
+                register.btnNov.PerformClick()
+                Assert.Equal("3002", register.txtKluc.Text)
+                register.txtSifra.Text = "P-3002"
             End Sub)
-        AddChangeDelete(register, "P-2002", "dProekti", "proSifra", "proIme", "proStatus")
+        Assert.Equal("Мост на Вардар", Db.Query("SELECT proIme FROM dProekti WHERE proKluc = 2001").Rows(0)(0))
+        AddChangeDelete(register, "P-3002", "dProekti", "proSifra", "proIme", "proStatus")
         Run(Sub()
                 register.cmbBaraj.SelectedIndex = 0
-                register.txtBaraj.Text = "2001"
+                register.txtBaraj.Text = "P-2"
                 register.btnBaraj.PerformClick()
-                Assert.Equal({"P-2001|Мост"}, Cells(register.gridBaza))
+                Assert.Equal({"P-2001|Мост на Вардар"}, Cells(register.gridBaza))
                 Choose(register.gridBaza, "P-2001")
                 Assert.Equal("2001", register.txtKluc.Text)
             End Sub)
