@@ -120,6 +120,20 @@ Public Class RegisterTests
             End Sub)
     End Sub
 
+    <Fact>
+    Public Sub EmployeesListKeepsKeyOrderAfterAChange()
+        Run(Sub()
+                Forms.frmGlavna.MeniGoreAdmin.PerformClick()
+                Dim register = Forms.frmVraboteni
+                Choose(register.gridBaza, "2")
+                register.txtEmail.Text = "ana@example.com"
+                register.btnPromeni.PerformClick()
+                Assert.Equal({"1", "2", "3"}, Cells(register.gridBaza, 0))
+                ' The position the form writes back into its navigator is the changed employee's row.
+                Assert.Equal("2", Cells(register.gridBaza, 0)(CInt(register.BindingNavigatorPositionItem.Text) - 1))
+            End Sub)
+    End Sub
+
     ' New, change with passive, and delete, as each of the three code registers runs them.
     Private Sub AddChangeDelete(ByVal register As Form, ByVal key As String, ByVal table As String, ByVal keyColumn As String, ByVal nameColumn As String, ByVal statusColumn As String)
         Dim opis = CType(Member(register, "txtOpis"), TextBox)

@@ -1,8 +1,9 @@
 ' Part of the SQL Server stand-in: runs T-SQL on PostgreSQL. It bridges only what the program's T-SQL
 ' needs: + joining text, MONTH/YEAR/DAY, whole-number columns LIKE'd against text, case-insensitive text
 ' (the schema's character types become citext), date literals read month before day (DateStyle MDY),
-' the schema's types, column names in the case the query or the schema wrote them, and CREATE PROCEDURE
-' kept and run when a client calls the procedure.
+' the schema's types, column names in the case the query or the schema wrote them, CREATE PROCEDURE
+' kept and run when a client calls the procedure, and the rows of a one-table SELECT without ORDER BY in
+' the order of the table's primary key.
 Imports System.Collections.Concurrent
 Imports System.Text.RegularExpressions
 Imports Npgsql
@@ -132,7 +133,7 @@ Public Module Database
         End If
 
         Dim results As New List(Of Result)
-        Using cmd As New NpgsqlCommand(sql, con)
+        Using cmd As New NpgsqlCommand(KeyOrder(con, sql), con)
             For Each p In parameters
                 cmd.Parameters.Add(ToNpgsql(p))
             Next
@@ -163,6 +164,30 @@ Public Module Database
             End Using
         End Using
         Return results
+    End Function
+
+    ' The primary key columns of each table, by lower-case table name ("" when it has none).
+    Private ReadOnly PrimaryKeys As New ConcurrentDictionary(Of String, String)
+
+    ' SQL Server gives the rows of a one-table SELECT without ORDER BY in the order of the table's
+    ' clustered primary key, PostgreSQL in storage order; such a query is given the key order.
+    Private Function KeyOrder(ByVal con As NpgsqlConnection, ByVal sql As String) As String
+        Dim m = Regex.Match(sql, "^\s*SELECT\s+(?!DISTINCT\b)([^;]*?)\s+FROM\s+\[?(\w+)\]?(\s+WHERE\s[^;]*)?\s*;?\s*$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+        If Not m.Success OrElse Regex.IsMatch(m.Groups(1).Value & m.Groups(3).Value, "\b(SELECT|ORDER|GROUP|UNION|JOIN)\b|\b(COUNT|SUM|MAX|MIN|AVG)\s*\(", RegexOptions.IgnoreCase) Then Return sql
+        Dim key = PrimaryKeys.GetOrAdd(m.Groups(2).Value.ToLowerInvariant(), Function(table)
+            Using cmd As New NpgsqlCommand("SELECT a.attname FROM pg_index i JOIN pg_attribute a ON a.attrelid = i.indrelid AND a.attnum = ANY(i.indkey) " &
+                                           "WHERE i.indisprimary AND i.indrelid = to_regclass(@t) ORDER BY array_position(i.indkey::int2[], a.attnum)", con)
+                cmd.Parameters.AddWithValue("t", table)
+                Dim columns As New List(Of String)
+                Using reader = cmd.ExecuteReader()
+                    While reader.Read()
+                        columns.Add(reader.GetString(0))
+                    End While
+                End Using
+                Return String.Join(", ", columns)
+            End Using
+        End Function)
+        Return If(key = "", sql, sql.TrimEnd().TrimEnd(";"c) & " ORDER BY " & key)
     End Function
 
     ' A call of a procedure that a CREATE PROCEDURE batch stored: its body runs with the call's parameters.
