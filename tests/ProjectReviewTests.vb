@@ -28,8 +28,7 @@ Public Class ProjectReviewTests
                 Assert.Equal(2, review.cmbPeriod.SelectedIndex)
                 review.btnPrikazi.PerformClick()
 
-                Dim rows = review.gridBaza.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", {2, 3, 4, 5, 6}.Select(Function(c) r.Cells(c).Value.ToString()))).ToList()
-                Assert.Equal({"P-1|Мост|2|3|7 часови и 50 минути", "P-2|Пат|1|1|1 часови и 45 минути"}, rows)
+                Assert.Equal({"P-1|Мост|2|3|7 часови и 50 минути", "P-2|Пат|1|1|1 часови и 45 минути"}, Cells(review.gridBaza, 2, 3, 4, 5, 6))
 
                 review.gridBaza.CurrentCell = review.gridBaza.Rows(0).Cells(2)
                 Assert.Equal(3, review.gridBaza1.Rows.Count)

@@ -76,8 +76,7 @@ Public Class ReviewTests
                 Assert.Equal(Month.AddDays(2), CDate(individual.gridBaza.Rows(0).Cells(1).Value.ToString()))
                 individual.gridBaza.CurrentCell = individual.gridBaza.Rows(0).Cells(1)
                 Assert.Equal(3, individual.gridBaza1.Rows.Count)
-                Dim projects = individual.gridProekti.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", {1, 2, 3}.Select(Function(c) r.Cells(c).Value.ToString())))
-                Assert.Equal({"0|1|08:00", "P-1|1|08:30"}, projects.OrderBy(Function(p) p))
+                Assert.Equal({"0|1|08:00", "P-1|1|08:30"}, Cells(individual.gridProekti, 1, 2, 3).OrderBy(Function(p) p))
 
                 ' In month mode the picker shows the opened month; another month chosen there is shown.
                 Assert.Equal(Month, individual.txtDataOd.Value.Date)
