@@ -56,13 +56,14 @@ Module ModulOpst
 #Region "Konekcija do Baza"
     Public Server1 As String = "sqlserver.example\erpdb,49178"
     Public Baza As String = "RabotnoVremePrirezo"
-    Public UserBaza As String
-    Public PassBaza As String
+    ' The database account, from the program's settings (App.config).
+    Public UserBaza As String = My.Settings.UserBaza
+    Public PassBaza As String = My.Settings.PassBaza
     ''' <summary>
-    ''' Module fields initialise in declaration order, so Server1 and Baza must stay above this
-    ''' line. Konekcija is built once, and changing Server1 or Baza later does not alter it.
+    ''' Module fields initialise in declaration order, so Server1, Baza, UserBaza and PassBaza must
+    ''' stay above this line. Konekcija is built once, and changing them later does not alter it.
     ''' </summary>
-    Public Konekcija As String = "Data Source=" & Server1 & ";Initial Catalog='" & Baza & "';User ID=sa; Password=YOUR_PASSWORD"
+    Public Konekcija As String = "Data Source=" & Server1 & ";Initial Catalog='" & Baza & "';User ID=" & UserBaza & "; Password=" & PassBaza
 #End Region
 
 #Region "Macedonian"
@@ -258,9 +259,10 @@ Module ModulOpst
             ' The loop prepends each term followed by " OR ", so the text always ends in that
             ' 4-character separator, which Left cuts off. For rows 3 then 5 it builds
             ' "korDelEdinica = 5 OR korDelEdinica = 3 OR " and keeps "korDelEdinica = 5 OR
-            ' korDelEdinica = 3". With no rows this line is skipped and the field keeps whatever
-            ' it held before.
+            ' korDelEdinica = 3". With no rows the condition matches no unit.
             PrivilegiiDelEdinicaCelTekst = Microsoft.VisualBasic.Left(retScalarText, Len(retScalarText) - 4)
+        Else
+            PrivilegiiDelEdinicaCelTekst = "1 = 0"
         End If
         conPrivilegiiDelEdinica.Close()
     End Sub
@@ -298,8 +300,10 @@ Module ModulOpst
 
 
             ' Same trimming as for business units: the trailing " OR " (4 characters) is removed,
-            ' and with no rows PrivilegiiLokaciiCelTekst is left unchanged.
+            ' and with no rows the condition matches no location.
             PrivilegiiLokaciiCelTekst = Microsoft.VisualBasic.Left(retScalarText, Len(retScalarText) - 4)
+        Else
+            PrivilegiiLokaciiCelTekst = "1 = 0"
         End If
         conPrivilegiiDelEdinica.Close()
     End Sub
@@ -446,7 +450,8 @@ Module ModulOpst
             KojClen = "korIme"
             KojClen2 = "korPrezime"
         ElseIf BarajPo = 1 Then
-            KojClen = "korPrerzime"
+            KojClen = "korPrezime"
+            KojClen2 = "korPrezime"
         End If
         ' Both name columns are matched by prefix. The column names come from fixed strings above,
         ' and the search text is passed as @tekst.
@@ -517,7 +522,8 @@ Module ModulOpst
             KojClen = "proSifra"
             KojClen2 = "proIme"
         ElseIf BarajPo = 1 Then
-            KojClen = "korPrerzime"
+            KojClen = "proIme"
+            KojClen2 = "proIme"
         End If
         ' The project code is matched by prefix, while the name is matched anywhere in the text.
         sql = "SELECT proKluc, proSifra, proIme FROM dProekti WHERE proKluc >= 1 AND proStatus = 1 AND (" & KojClen & " LIKE @tekst + '%' OR " & KojClen2 & " LIKE '%' + @tekst + '%')"
@@ -584,7 +590,8 @@ Module ModulOpst
             KojClen = "aktSifra"
             KojClen2 = "aktIme"
         ElseIf BarajPo = 1 Then
-            KojClen = "korPrerzime"
+            KojClen = "aktIme"
+            KojClen2 = "aktIme"
         End If
         ' The activity code is matched anywhere in the text, while the name is matched by prefix,
         ' which is the reverse of the project search.

@@ -179,6 +179,7 @@ Public Class frmAktivnosti
             txtKluc.Focus()
             PopolniGrid()
         Catch ex As Exception
+            sqlk.Close()
             ' Any failure, not only a duplicate code, shows this message.
             MsgBox("Шифрата веќе постои во базата! Пробајте повторно.", MsgBoxStyle.OkOnly, "Грешка при извршување!")
         End Try
@@ -229,6 +230,7 @@ Public Class frmAktivnosti
 
                 End Try
             Catch ex As Exception
+                sqlk.Close()
                 MsgBox("Шифрата не трпи промени! Ако имате грешка во шифрата, избришете го податокот и внесете го како нов.", MsgBoxStyle.Critical, "Zenvinor - Грешка при извршување!")
             End Try
         Catch ex As Exception
@@ -340,7 +342,7 @@ Public Class frmAktivnosti
             Konekcija.ConnectionString = ModulOpst.Konekcija
             Dim drD As SqlDataReader
             ' The next code is the largest aktKluc plus one, for example 17 gives 18. On an empty
-            ' table MAX returns a single NULL row, CDbl throws, and txtKluc stays blank.
+            ' table MAX returns a single NULL row and the first code is 1.
             sql = "SELECT Max (aktKluc) FROM dAktivnosti"
             Dim max As String
             With Komanda
@@ -352,7 +354,7 @@ Public Class frmAktivnosti
             drD = Komanda.ExecuteReader()
             If drD.HasRows Then
                 Do While (drD.Read())
-                    max = CDbl(drD.GetValue(0))
+                    max = If(IsDBNull(drD.GetValue(0)), 0, CDbl(drD.GetValue(0)))
                     txtKluc.Text = max + 1
                 Loop
             Else
@@ -460,7 +462,7 @@ Public Class frmAktivnosti
         End If
         cryRpt.Load(ReportPath)
 
-        cryRpt.DataSourceConnections.Item(0).SetConnection(ModulOpst.Server1, ModulOpst.Baza, "sa", "YOUR_PASSWORD")
+        cryRpt.DataSourceConnections.Item(0).SetConnection(ModulOpst.Server1, ModulOpst.Baza, ModulOpst.UserBaza, ModulOpst.PassBaza)
         cryRpt.VerifyDatabase()
 
         ' The report prints the rows already fetched into ds, not a fresh query of its own.

@@ -805,7 +805,7 @@ Public Class frmEdinecen
         myReportDocument.Load(reportPath)
         ' The report's own connection is pointed at Server1/Baza before VerifyDatabase, so the
         ' check runs against the same database.
-        myReportDocument.DataSourceConnections(0).SetConnection(Server1, Baza, "sa", "YOUR_DB_PASSWORD")
+        myReportDocument.DataSourceConnections(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
         myReportDocument.VerifyDatabase()
         myReportDocument.SetDataSource(myDataSet)
         frmPreglediCr.Text = "Прегледи"
@@ -882,7 +882,7 @@ Public Class frmEdinecen
         End If
         Dim myReportDocument As New ReportDocument
         myReportDocument.Load(reportPath)
-        myReportDocument.DataSourceConnections(0).SetConnection(Server1, Baza, "sa", "YOUR_DB_PASSWORD")
+        myReportDocument.DataSourceConnections(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
         myReportDocument.VerifyDatabase()
         myReportDocument.SetDataSource(myDataSet)
         frmPreglediCr.Text = "Прегледи"
@@ -1328,7 +1328,7 @@ Public Class frmEdinecen
         ' Port 587 with EnableSsl makes SmtpClient start TLS on the plain connection.
         Prakjac.Port = 587
 
-        Dim Sifra As New System.Net.NetworkCredential("worktime@company.example", "YOUR_SMTP_PASSWORD")
+        Dim Sifra As New System.Net.NetworkCredential("worktime@company.example", My.Settings.PassMail)
         Prakjac.Credentials = Sifra
 
         Prakjac.EnableSsl = True
@@ -1340,11 +1340,11 @@ Public Class frmEdinecen
 
         Dim Poraka As New System.Net.Mail.MailMessage("worktime@company.example", Promenliva.ToString, "DNIZ_" & Format(OdGridData, "dd.MM.yyyy") & " " & EdinecenIme, TekstVoEmail)
 
-        ' Send errors are swallowed, and the user gets no message either way.
+        ' A send error is shown to the user.
         Try
             Prakjac.Send(Poraka)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, naslov)
         End Try
 
 
@@ -1423,13 +1423,14 @@ Public Class frmEdinecen
         My.Settings.NaKojMail = Promenliva.ToString()
         My.Settings.Save()
 
-        OdGridData = gridBaza.CurrentRow.Cells(1).Value.ToString
+        ' The period mail does not need a selected day; a period with no worked days has none.
+        If gridBaza.CurrentRow IsNot Nothing Then OdGridData = gridBaza.CurrentRow.Cells(1).Value.ToString
 
         Dim Prakjac As New System.Net.Mail.SmtpClient
         Prakjac.Host = "smtp.gmail.com"
         Prakjac.Port = 587
 
-        Dim Sifra As New System.Net.NetworkCredential("worktime@company.example", "YOUR_SMTP_PASSWORD")
+        Dim Sifra As New System.Net.NetworkCredential("worktime@company.example", My.Settings.PassMail)
         Prakjac.Credentials = Sifra
 
         Prakjac.EnableSsl = True
@@ -1442,7 +1443,7 @@ Public Class frmEdinecen
         Try
             Prakjac.Send(Poraka)
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, naslov)
         End Try
 
     End Sub

@@ -28,11 +28,18 @@ Public Class frmGlavna
         updatestranica1 = WebRequest.Create("http://timetracking.example/updateRabVremeAdm.txt")
 
         Dim updatestranica2 As HttpWebResponse
-        updatestranica2 = updatestranica1.GetResponse()
-        Dim s1 As New System.IO.StreamReader(updatestranica2.GetResponseStream)
-
         Dim updateceli As String
-        updateceli = s1.ReadToEnd()
+        Try
+            updatestranica2 = updatestranica1.GetResponse()
+            Dim s1 As New System.IO.StreamReader(updatestranica2.GetResponseStream)
+
+            updateceli = s1.ReadToEnd()
+            s1.Close()
+            updatestranica2.Close()
+        Catch ex As WebException
+            ' Without the update server the program starts as the version it is.
+            updateceli = Application.ProductVersion
+        End Try
 
 
         Dim verzijaNova As String = Application.ProductVersion
@@ -181,7 +188,7 @@ Public Class frmGlavna
 
         Dim I As Integer
 
-        For I = My.Application.OpenForms.Count - 2 To 1 Step -2
+        For I = My.Application.OpenForms.Count - 1 To 0 Step -1
             If My.Application.OpenForms.Item(I) IsNot Me Then
                 My.Application.OpenForms.Item(I).Close()
             End If

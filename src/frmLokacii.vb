@@ -32,7 +32,7 @@ Public Class frmLokacii
         ' reads.
         gridBaza.SelectionMode = DataGridViewSelectionMode.FullRowSelect
         PopolniGrid()
-        PopolniPolinja()
+        If gridBaza.CurrentRow IsNot Nothing Then PopolniPolinja()
 
         cmbBaraj.SelectedIndex = 0
     End Sub
@@ -202,9 +202,11 @@ Public Class frmLokacii
         ' The date goes as text in month/day/year order.
         sqlKomanda.Parameters.AddWithValue("@data", Format(DenesnaData, "MM/dd/yyyy"))
         sqlKomanda.Parameters.AddWithValue("@firma", CStr(FirmaID))
-        sqlKomanda.ExecuteNonQuery()
-
-        sqlKonekcija.Close()
+        Try
+            sqlKomanda.ExecuteNonQuery()
+        Finally
+            sqlKonekcija.Close()
+        End Try
         CistiForma()
         txtKluc.Focus()
         PopolniGrid()
@@ -290,6 +292,7 @@ Public Class frmLokacii
                 End Try
 
             Catch ex As Exception
+                sqlKonekcija.Close()
                 MsgBox("Податокот моментално е врзан со други табели и податоци! ", , "Грешка при извршување!")
 
             End Try
@@ -332,9 +335,14 @@ Public Class frmLokacii
         pozicija = BindingNavigatorPositionItem.Text
 
         If NovVnes = 1 Then
-            ' If the insert throws, for example on a duplicate key, the flags below are not reset
-            ' and the form stays in entry mode.
-            NovPodatok()
+            ' If the insert fails, for example on a duplicate key, the user is told and the form
+            ' stays in entry mode.
+            Try
+                NovPodatok()
+            Catch ex As Exception
+                MsgBox("Шифрата веќе постои во базата! Пробајте повторно.", MsgBoxStyle.OkOnly, "Грешка при извршување!")
+                Exit Sub
+            End Try
             btnNov.Enabled = True
             gridBaza.Enabled = True
             NovVnes = 0
@@ -420,7 +428,7 @@ Public Class frmLokacii
             dr = sqlKomanda.ExecuteReader
             If dr.HasRows Then
                 Do While dr.Read
-                    max = CDbl(dr.GetValue(0))
+                    max = If(IsDBNull(dr.GetValue(0)), 0, CDbl(dr.GetValue(0)))
                     txtKluc.Text = max + 1
                 Loop
             End If
@@ -575,7 +583,7 @@ Public Class frmLokacii
 
         oReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument
         oReport.Load(filePath)
-        oReport.DataSourceConnections.Item(0).SetConnection(Server1, Baza, "sa", "<db-password>")
+        oReport.DataSourceConnections.Item(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
 
 
         oReport.VerifyDatabase()

@@ -364,7 +364,7 @@ Public Class frmMesecenPregled
             BrDaniVoMesec = 28
         End If
 
-        If Godina = 2008 Or Godina = 2012 Or Godina = 2016 Or Godina = 2020 Or Godina = 2024 Or Godina = 2028 Then
+        If Date.IsLeapYear(Godina) Then
             If Mesec = 2 Then
                 BrDaniVoMesec = 29
             End If
@@ -589,8 +589,8 @@ Public Class frmMesecenPregled
         KojDen = 1
         BrDaniVoMesec = 30
 
-        ' Days in the month are 31 for the listed months, 28 for February, and 29 only for
-        ' February in the years listed below. Every other month has 30. This is the same logic as
+        ' Days in the month are 31 for the listed months, 28 for February, and 29 for February
+        ' of a leap year. Every other month has 30. This is the same logic as
         ' in PopolniRabotniCasovi.
         If Mesec = 1 Or Mesec = 3 Or Mesec = 5 Or Mesec = 7 Or Mesec = 8 Or Mesec = 8 Or Mesec = 10 Or Mesec = 12 Then
             BrDaniVoMesec = 31
@@ -600,7 +600,7 @@ Public Class frmMesecenPregled
             BrDaniVoMesec = 28
         End If
 
-        If Godina = 2008 Or Godina = 2012 Or Godina = 2016 Or Godina = 2020 Or Godina = 2024 Or Godina = 2028 Then
+        If Date.IsLeapYear(Godina) Then
             If Mesec = 2 Then
                 BrDaniVoMesec = 29
             End If
@@ -1337,8 +1337,9 @@ Public Class frmMesecenPregled
 
             APP = New Microsoft.Office.Interop.Excel.ApplicationClass
             ' Excel interop calls are known to fail under some non-English thread cultures, so
-            ' en-US is set before the first workbook call. It is not set back, so later
-            ' culture-dependent conversions on this thread run under en-US.
+            ' en-US is set before the first workbook call. The user's culture is set back after
+            ' the export, because the day dates of the recalculation are read in it.
+            Dim Kultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
             Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture("en-US")
 
             workbook = APP.Workbooks.Add()
@@ -1406,14 +1407,18 @@ Public Class frmMesecenPregled
             vrska.ConnectionString = Konekcija
 
             ' This query selects only the shown fields, so reader indices 0 to 42 map straight
-            ' onto sheet columns. No privilege clause is added here, unlike in PopolniGrid.
+            ' onto sheet columns. Levels 2 and 3 get the same privilege clause as in PopolniGrid.
             Dim SqlSel2 As String = "SELECT korKluc, korIme, korPrezime,mesDen1, mesDen2, mesDen3, mesDen4, mesDen5, mesDen6, mesDen7, mesDen8, mesDen9, mesDen10, " & _
                     "mesDen11, mesDen12, mesDen13, mesDen14, mesDen15, mesDen16, mesDen17, mesDen18, mesDen19, mesDen20, " & _
                     "mesDen21, mesDen22, mesDen23, mesDen24, mesDen25, mesDen26, mesDen27, mesDen28, mesDen29, mesDen30, " & _
                     "mesDen31, mesVkupno, mesPreku, mesPauza, mesRR, mesGO, mesPraznik, mesSD, mesBol, MesOstOt " & _
                     "FROM dKorisnici, dMesecna " & _
                     "WHERE korKluc = mesKluc AND  mesMesec = '" & Mesec & "' AND mesGodina = '" & Godina & "' AND " & SQLSelekcija
-
+            If KorisnikPrivilegii = 2 Then
+                SqlSel2 = SqlSel2 & " AND (" & PrivilegiiDelEdinicaCelTekst & ")"
+            ElseIf KorisnikPrivilegii = 3 Then
+                SqlSel2 = SqlSel2 & " AND (" & PrivilegiiLokaciiCelTekst & ")"
+            End If
 
             komanda.CommandText = SqlSel2
             komanda.Connection = vrska
@@ -1473,6 +1478,7 @@ Public Class frmMesecenPregled
             workbook.Close()
 
             APP.Quit()
+            Threading.Thread.CurrentThread.CurrentCulture = Kultura
 
         End If
 
@@ -1503,8 +1509,8 @@ Public Class frmMesecenPregled
 
         EdinecenDataMesec = txtMesec.Text
         EdinecenDataGodina = txtGodina.Text
-        ' CurrentRow is Nothing when the grid is empty, so a double-click on an empty grid throws
-        ' here.
+        ' An empty grid has no current row, so a double-click there opens nothing.
+        If gridBaza.CurrentRow Is Nothing Then Exit Sub
         EdinecenDosie = gridBaza.CurrentRow.Cells(0).Value.ToString
         EdinecenIme = gridBaza.CurrentRow.Cells(1).Value.ToString & " " & gridBaza.CurrentRow.Cells(2).Value.ToString
 

@@ -36,6 +36,8 @@ Public Class frmPeriodicenPregled
     Dim OdbranaVerifikacijaDo As Integer = 0
 
     Dim SQLSelekcija As String = ""
+    ' The privilege condition of the grid query, which the footer counts and the total take too.
+    Dim SQLPrivilegii As String = ""
     Dim SQLPodredi As String = ""
 
     Dim Report As String
@@ -178,7 +180,7 @@ Public Class frmPeriodicenPregled
         skonekcija.ConnectionString = Konekcija
         Dim DataRdr As SqlDataReader
 
-        Dim sqlSonda As String = "SELECT SUM(vreCas) FROM dRabVreme " & "WHERE  " & SQLSelekcija & ""
+        Dim sqlSonda As String = "SELECT SUM(vreCas) FROM dRabVreme, dKorisnici " & "WHERE vreDosie = korKluc AND " & SQLSelekcija & SQLPrivilegii
         scmd.CommandText = sqlSonda
         scmd.Connection = skonekcija
         skonekcija.Open()
@@ -205,7 +207,7 @@ Public Class frmPeriodicenPregled
         skonekcija.ConnectionString = Konekcija
         Dim DataRdr As SqlDataReader
 
-        Dim sqlSonda As String = "SELECT SUM(vreMin) FROM dRabVreme " & "WHERE " & SQLSelekcija & ""
+        Dim sqlSonda As String = "SELECT SUM(vreMin) FROM dRabVreme, dKorisnici " & "WHERE vreDosie = korKluc AND " & SQLSelekcija & SQLPrivilegii
         scmd.CommandText = sqlSonda
         scmd.Connection = skonekcija
         skonekcija.Open()
@@ -225,8 +227,8 @@ Public Class frmPeriodicenPregled
         skonekcija.Close()
     End Sub
     ''' <summary>
-    ''' Computes the period total over SQLSelekcija, with the same carry of minutes into hours as
-    ''' PrikaziVkVreme, and shows it in lblvreme.
+    ''' Computes the period total over SQLSelekcija and SQLPrivilegii, with the same carry of minutes
+    ''' into hours as PrikaziVkVreme, and shows it in lblvreme.
     ''' </summary>
     Private Sub PrikaziSeVkupnoVreme()
         Dim VkMinutiBroj As Integer
@@ -264,7 +266,7 @@ Public Class frmPeriodicenPregled
         skonekcija.ConnectionString = Konekcija
         Dim DataRdr As SqlDataReader
 
-        Dim sqlSonda As String = "SELECT DISTINCT(vreDosie) FROM dRabVreme " & "WHERE " & SQLSelekcija & " ORDER BY vreDosie"
+        Dim sqlSonda As String = "SELECT DISTINCT(vreDosie) FROM dRabVreme, dKorisnici " & "WHERE vreDosie = korKluc AND " & SQLSelekcija & SQLPrivilegii & " ORDER BY vreDosie"
         scmd.CommandText = sqlSonda
         scmd.Connection = skonekcija
         skonekcija.Open()
@@ -293,7 +295,7 @@ Public Class frmPeriodicenPregled
         skonekcija.ConnectionString = Konekcija
         Dim DataRdr As SqlDataReader
 
-        Dim sqlSonda As String = "SELECT DISTINCT(vreAktivnost) FROM dRabVreme " & "WHERE " & SQLSelekcija & " ORDER BY vreAktivnost"
+        Dim sqlSonda As String = "SELECT DISTINCT(vreAktivnost) FROM dRabVreme, dKorisnici " & "WHERE vreDosie = korKluc AND " & SQLSelekcija & SQLPrivilegii & " ORDER BY vreAktivnost"
         scmd.CommandText = sqlSonda
         scmd.Connection = skonekcija
         skonekcija.Open()
@@ -321,7 +323,7 @@ Public Class frmPeriodicenPregled
         skonekcija.ConnectionString = Konekcija
         Dim DataRdr As SqlDataReader
 
-        Dim sqlSonda As String = "SELECT DISTINCT(vreProekt) FROM dRabVreme " & "WHERE " & SQLSelekcija & " ORDER BY vreProekt"
+        Dim sqlSonda As String = "SELECT DISTINCT(vreProekt) FROM dRabVreme, dKorisnici " & "WHERE vreDosie = korKluc AND " & SQLSelekcija & SQLPrivilegii & " ORDER BY vreProekt"
         scmd.CommandText = sqlSonda
         scmd.Connection = skonekcija
         skonekcija.Open()
@@ -348,9 +350,8 @@ Public Class frmPeriodicenPregled
 
         skonekcija.ConnectionString = Konekcija
         Dim DataRdr As SqlDataReader
-        ' Stores MAX(vreKluc) for the day and dossier, which feeds the "# Акт." column. MAX over
-        ' no rows yields NULL, the cast fails and the value becomes 0.
-        Dim sqlSonda As String = "SELECT MAX(vreKluc) FROM dRabVreme WHERE vreData = '" & Format(Den, "yyyy/MM/dd") & "' AND vreDosie = '" & ZaDosie & "'"
+        ' Stores the number of entries of the day and dossier, which feeds the "# Акт." column.
+        Dim sqlSonda As String = "SELECT COUNT(vreKluc) FROM dRabVreme WHERE vreData = '" & Format(Den, "yyyy/MM/dd") & "' AND vreDosie = '" & ZaDosie & "'"
 
         scmd.CommandText = sqlSonda
         scmd.Connection = skonekcija
@@ -480,11 +481,12 @@ Public Class frmPeriodicenPregled
     End Sub
     Private Sub txtDataOd_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDataOd.ValueChanged
         DataOd = txtDataOd.Value
-        ' In the week view, Do is kept at Od + 6 on every change of Od.
+        ' In the week view, Do is kept at Od + 6 on every change of Od. In the other views the Do
+        ' picker keeps the date the user chose.
         If cmbPeriod.SelectedIndex = 2 Then
             DataDo = DateAdd(DateInterval.Day, 6, DataOd)
+            txtDataDo.Value = DataDo
         End If
-        txtDataDo.Value = DataDo
     End Sub
     Private Sub PopolniGrid()
 
@@ -520,16 +522,19 @@ Public Class frmPeriodicenPregled
         ' Privilege 2 adds the condition in PrivilegiiDelEdinicaCelTekst, and privilege 3 the one
         ' in PrivilegiiLokaciiCelTekst. Any other value sees every row SQLSelekcija matches.
         If KorisnikPrivilegii = 2 Then
+            SQLPrivilegii = " AND (" & PrivilegiiDelEdinicaCelTekst & ")"
             sqlSonda = "SELECT DISTINCT vreData, vreDosie, korIme + ' ' + korPrezime AS ImePrezime, vreOdobreno " & _
          " FROM dRabVreme, dKorisnici WHERE vreDosie = korKluc " & _
          " AND " & SQLSelekcija & " AND (" & PrivilegiiDelEdinicaCelTekst & _
          ") GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & If(rbAsc.Checked, " ASC", " DESC")
         ElseIf KorisnikPrivilegii = 3 Then
+            SQLPrivilegii = " AND (" & PrivilegiiLokaciiCelTekst & ")"
             sqlSonda = "SELECT DISTINCT vreData, vreDosie, korIme + ' ' + korPrezime AS ImePrezime, vreOdobreno " & _
         " FROM dRabVreme, dKorisnici WHERE vreDosie = korKluc " & _
         " AND " & SQLSelekcija & " AND (" & PrivilegiiLokaciiCelTekst & _
         ") GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & If(rbAsc.Checked, " ASC", " DESC")
         Else
+            SQLPrivilegii = ""
             sqlSonda = "SELECT DISTINCT vreData, vreDosie, korIme + ' ' + korPrezime AS ImePrezime, vreOdobreno " & _
           " FROM dRabVreme, dKorisnici WHERE vreDosie = korKluc " & _
           " AND " & SQLSelekcija & " GROUP BY vreData, vreDosie, korIme, korPrezime, vreOdobreno ORDER by " & SQLPodredi & If(rbAsc.Checked, " ASC", " DESC")
@@ -591,8 +596,8 @@ Public Class frmPeriodicenPregled
         gridBaza.Columns.Item(5).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         gridBaza.Columns.Item(6).Width = 135
 
-        ' The footer counts and the total use SQLSelekcija alone, without the privilege condition
-        ' added to the grid query above.
+        ' The footer counts and the total use SQLSelekcija with the privilege condition of the
+        ' grid query above.
         Call KolkuVkVraboteni()
         Call KolkuVkAktivnosti()
         Call KolkuVkProekti()
@@ -899,7 +904,7 @@ Public Class frmPeriodicenPregled
         End If
         Dim Rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Rpt.Load(RptClass)
-        Rpt.DataSourceConnections.Item(0).SetConnection(Server1, Baza, "sa", "YOUR_DB_PASSWORD")
+        Rpt.DataSourceConnections.Item(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
         Rpt.VerifyDatabase()
         Rpt.SetDataSource(ds)
         frmPreglediCr.Text = "Прегледи"
@@ -1041,7 +1046,7 @@ Public Class frmPeriodicenPregled
         End If
         Dim Rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         Rpt.Load(RptClass)
-        Rpt.DataSourceConnections.Item(0).SetConnection(Server1, Baza, "sa", "YOUR_DB_PASSWORD")
+        Rpt.DataSourceConnections.Item(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
         Rpt.VerifyDatabase()
         Rpt.SetDataSource(ds)
         frmPreglediCr.Text = "Прегледи"

@@ -50,9 +50,9 @@ Public Class frmPregledAktivnosti
     Dim OdGrid2Dosie As Integer = 0
 
     'Spremi vo baza zbiren izvestaj
-    Dim Report As String
-    Dim Tabela As String
-    Dim PrintSQL As String
+    Dim Report As String = "crPregledAktivnostiZbiren.rpt"
+    Dim Tabela As String = "dPrintSQL"
+    Dim PrintSQL As String = "SELECT printKluc, printTxt1, printTxt2, printTxt3, printTxt4, printTxt5, printTxt6, printTxt7, printTxt8, printData4, printData5 FROM dPrintSQL"
 
     Private Sub frmPregledAktivnosti_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The dates must be set before SelectedIndex is assigned below, because that assignment
@@ -207,14 +207,11 @@ Public Class frmPregledAktivnosti
 
 
         ' In week mode the end date always trails the start by six days. Picking the 10th gives
-        ' the 16th.
+        ' the 16th. In the other modes the end picker keeps the date the user chose.
         If cmbPeriod.SelectedIndex = 2 Then
             DataDo = DateAdd(DateInterval.Day, 6, DataOd)
+            txtDataDo.Value = DataDo
         End If
-
-        ' In the other modes this writes the stored DataDo back into the end picker, even while
-        ' that picker is hidden.
-        txtDataDo.Value = DataDo
 
     End Sub
 
@@ -955,8 +952,8 @@ Public Class frmPregledAktivnosti
     End Sub
 
     ''' <summary>
-    ''' PrintSQL, Tabela and Report are assigned only inside the PopolniGrid loop. Printing
-    ''' therefore relies on an earlier display that returned at least one activity.
+    ''' PrintSQL, Tabela and Report start at the standard summary; the PopolniGrid loop chooses the
+    ''' report of the mode shown.
     ''' </summary>
     Private Sub Pecati()
         Dim rptReport As CrystalDecisions.CrystalReports.Engine.ReportDocument
@@ -977,7 +974,7 @@ Public Class frmPregledAktivnosti
         Else
             rptReport = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
             rptReport.Load(reportPath)
-            rptReport.DataSourceConnections.Item(0).SetConnection(Server1, Baza, "sa", "YOUR_DB_PASSWORD")
+            rptReport.DataSourceConnections.Item(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
             rptReport.VerifyDatabase()
             ' The DataSet table is named after Tabela, which is dPrintSQL.
             rptReport.SetDataSource(dsPrint)

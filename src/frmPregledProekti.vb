@@ -195,7 +195,7 @@ Public Class frmPregledProekti
         End If
         Dim rptReport As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
         rptReport.Load(reportPath)
-        rptReport.DataSourceConnections.Item(0).SetConnection(Server1, Baza, "sa", "YOUR_DB_PASSWORD")
+        rptReport.DataSourceConnections.Item(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
         rptReport.VerifyDatabase()
         rptReport.SetDataSource(dsPrint)
         frmPreglediCr.Text = "Прегледи"

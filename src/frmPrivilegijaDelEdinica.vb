@@ -60,12 +60,13 @@ Public Class frmPrivilegijaDelEdinica
     End Sub
 
     Private Sub BrisiPodatok()
+        If gridBaza.CurrentRow Is Nothing Then Exit Sub
+
         Dim baza As New SqlClient.SqlConnection
         Dim pod As New SqlClient.SqlCommand
         Dim brisipod As String = "DELETE FROM dPrivDelEdinici WHERE preKluc = @kluc AND preDosie = @dosie"
         ' MaxSifra numbers preKluc per user, so the same key can exist for other users; preDosie
-        ' narrows the delete to this one. With an empty grid CurrentRow is Nothing and this line
-        ' throws.
+        ' narrows the delete to this one.
         pod.Parameters.AddWithValue("@kluc", gridBaza.CurrentRow.Cells(0).Value.ToString)
         pod.Parameters.AddWithValue("@dosie", KorisnikVoPrivilegii)
         baza.ConnectionString = Konekcija
@@ -94,8 +95,8 @@ Public Class frmPrivilegijaDelEdinica
             If chitaj.HasRows Then
                 While chitaj.Read
                     ' Keys are numbered per user: a highest preKluc of 4 gives 5. With no rows MAX
-                    ' returns NULL, the conversion throws, the error is swallowed and kojaSifra
-                    ' keeps its last value, 0 on a fresh form.
+                    ' returns NULL and kojaSifra keeps its last value, 0 on a fresh form.
+                    If IsDBNull(chitaj.GetValue(0)) Then Exit While
                     max = CDbl(chitaj.GetValue(0))
                     kojaSifra = max + 1
                 End While

@@ -126,10 +126,10 @@ Public Class frmPrivilegijaLokacija
             Reader = Komanda.ExecuteReader
             If Reader.HasRows Then
                 While Reader.Read = True
+                    ' MAX always returns one row, NULL when the user holds no entries; kojaSifra
+                    ' then keeps its previous value, 0 on first use.
+                    If IsDBNull(Reader.GetValue(0)) Then Exit While
                     Kluc = CStr(CDbl(Reader.GetValue(0)))
-                    ' MAX always returns one row, NULL when the user holds no entries; CDbl then
-                    ' throws, the outer Catch swallows it, and kojaSifra keeps its previous value,
-                    ' 0 on first use.
                     kojaSifra = Kluc + 1
                 End While
             Else

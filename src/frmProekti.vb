@@ -224,9 +224,11 @@ Public Class frmProekti
         MyCommand.Parameters.AddWithValue("@userData", Format(ModulOpst.DenesnaData, "MM/dd/yyyy"))
         MyCommand.Parameters.AddWithValue("@firma", CStr(ModulOpst.FirmaID))
 
-        MyCommand.ExecuteNonQuery()
-
-        MyConnection.Close()
+        Try
+            MyCommand.ExecuteNonQuery()
+        Finally
+            MyConnection.Close()
+        End Try
 
         CistiForma()
         txtSifra.Focus()
@@ -277,6 +279,7 @@ Public Class frmProekti
                 End Try
 
             Catch ex As Exception
+                MyConnection.Close()
                 MsgBox("Шифрата не трпи промени! Ако имате грешка во шифрата, избришете го податокот и внесете го како нов.", MsgBoxStyle.Critical, "Демоинфо - Грешка при извршување!")
             End Try
 
@@ -328,6 +331,7 @@ Public Class frmProekti
                 End Try
 
             Catch ex As Exception
+                MyConnection.Close()
                 MsgBox("Податокот моментално е врзан со други табели и податоци! ", MsgBoxStyle.OkOnly, "Грешка при извршување!")
             End Try
 
@@ -372,9 +376,14 @@ Public Class frmProekti
 
         If NovVnes = 1 Then
 
-            ' NovPodatok has no Try. If the insert fails, the exception leaves this handler before
-            ' the lines below, and the form stays in new-entry mode.
-            Call NovPodatok()
+            ' If the insert fails, for example on a duplicate key, the user is told and the form
+            ' stays in new-entry mode.
+            Try
+                Call NovPodatok()
+            Catch ex As Exception
+                MsgBox("Шифрата веќе постои во базата! Пробајте повторно.", MsgBoxStyle.OkOnly, "Грешка при извршување!")
+                Exit Sub
+            End Try
             btnNov.Enabled = True
             gridBaza.Enabled = True
             NovVnes = 0

@@ -38,6 +38,7 @@ Public Class frmPromeniLozinka
             txtLozinka.Focus()
 
         End If
+        KonekcionString.Close()
 
     End Sub
 

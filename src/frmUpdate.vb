@@ -22,7 +22,11 @@ Public Class frmUpdate
     Private Sub daunlodiraj_DownloadFileCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles daunlodiraj.DownloadFileCompleted
 
         Me.Close()
-        MsgBox("Успешно превземена нова верзија", MsgBoxStyle.Information, "Pelvovex превземање")
+        If e.Error IsNot Nothing Or e.Cancelled Then
+            MsgBox("Превземањето не успеа", MsgBoxStyle.Exclamation, "Pelvovex превземање")
+        Else
+            MsgBox("Успешно превземена нова верзија", MsgBoxStyle.Information, "Pelvovex превземање")
+        End If
     End Sub
 
     Private Sub daunlodiraj_DownloadProgressChanged(sender As Object, e As System.Net.DownloadProgressChangedEventArgs) Handles daunlodiraj.DownloadProgressChanged

@@ -124,6 +124,7 @@ Public Class frmVlez
             MsgBox("Погрешни корисничко ID или лозинка", MsgBoxStyle.Information, "Инфотек")
             txtKorisnikID.Focus()
         End If
+        Konekcija.Close()
 #End Region
     End Sub
     Private Sub Izlez()

@@ -175,8 +175,11 @@ Public Class frmVraboteni
         komanda.Parameters.AddWithValue("@status", pasiven)
         komanda.Parameters.AddWithValue("@firma", FirmaID)
         komanda.Parameters.AddWithValue("@email", txtEmail.Text)
-        komanda.ExecuteNonQuery()
-        sqlKonekcija.Close()
+        Try
+            komanda.ExecuteNonQuery()
+        Finally
+            sqlKonekcija.Close()
+        End Try
         CistiForma()
         txtKluc.Focus()
         PopolniGrid()
@@ -240,6 +243,7 @@ Public Class frmVraboteni
                     MsgBox("Базата е празна!", , "Грешка при извршување!")
                 End Try
             Catch ex As Exception
+                sqlKonekcija.Close()
                 MsgBox("Податокот моментално е врзан со други табели и податоци! ", , "Грешка при извршување!")
             End Try
         End If
@@ -263,7 +267,14 @@ Public Class frmVraboteni
         Dim Pozicija As Integer = BindingNavigatorPositionItem.Text
 
         If NovVnes = 1 Then
-            NovPodatok()
+            ' If the insert fails, for example on a duplicate key, the user is told and the form
+            ' stays in entry mode.
+            Try
+                NovPodatok()
+            Catch ex As Exception
+                MsgBox("Шифрата веќе постои во базата! Пробајте повторно.", MsgBoxStyle.OkOnly, "Грешка при извршување!")
+                Exit Sub
+            End Try
             btnNov.Enabled = True
             gridBaza.Enabled = True
             NovVnes = 0
@@ -324,7 +335,7 @@ Public Class frmVraboteni
             citac = komanda.ExecuteReader
             If citac.HasRows Then
                 While citac.Read
-                    Max = CDbl(citac.GetValue(0))
+                    Max = If(IsDBNull(citac.GetValue(0)), 0, CDbl(citac.GetValue(0)))
                     txtKluc.Text = Max + 1
                 End While
             Else
@@ -420,7 +431,7 @@ Public Class frmVraboteni
         End If
         Dim rpt As New CrystalDecisions.CrystalReports.Engine.ReportDocument
         rpt.Load(ReportPath)
-        rpt.DataSourceConnections(0).SetConnection(Server1, Baza, "sa", "YOUR_DB_PASSWORD")
+        rpt.DataSourceConnections(0).SetConnection(Server1, Baza, UserBaza, PassBaza)
         rpt.VerifyDatabase()
         rpt.SetDataSource(daReportData)
 
@@ -445,12 +456,15 @@ Public Class frmVraboteni
     End Sub
 
     ' Refilling the list raises this event again (under Mono on every refill), so the refill it starts does not start another.
+    ' The refill would select the first firm, so the chosen one is selected again.
     Private PolniFirma As Boolean = False
 
     Private Sub cmbFirma_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbFirma.SelectedIndexChanged
         If PolniFirma Then Exit Sub
         PolniFirma = True
+        Dim izbrana = cmbFirma.SelectedValue
         PopolniFirma()
+        cmbFirma.SelectedValue = izbrana
         PolniFirma = False
     End Sub
 #End Region

@@ -19,8 +19,6 @@ Friend Module Ui
             IO.File.Copy(report, "J:\Reports\" & IO.Path.GetFileName(report), True)
             IO.File.Copy(report, ModulOpst.PatekaPrint & "\" & IO.Path.GetFileName(report), True)
         Next
-        ' The update check leaves its response open; in one process the tests start the program many times.
-        Net.ServicePointManager.DefaultConnectionLimit = 1000
         Dim ready As New ManualResetEvent(False)
         Dim worker As New Thread(Sub()
                                      AddHandler Application.ThreadException, Sub(sender, e) uiFailure = e.Exception
@@ -154,7 +152,7 @@ Friend Module Db
     ' Back to the seed rows of db/schema.sql, with the administrator's first password changed.
     Public Sub Reset(Optional ByVal adminPassword As String = "tajna")
         Execute("DELETE FROM dRabVreme; DELETE FROM dMesecna; DELETE FROM dPrintSQL; DELETE FROM dPrivLokacii; DELETE FROM dPrivDelEdinici; " &
-                "DELETE FROM dKorisnici WHERE korKluc > 1; DELETE FROM dProekti WHERE proKluc > 0; DELETE FROM dLokacii WHERE lokKluc > 1; DELETE FROM dDelEdinica WHERE ediKluc > 1; " &
+                "DELETE FROM dKorisnici WHERE korKluc > 1; DELETE FROM dProekti WHERE proKluc > 0; DELETE FROM dLokacii WHERE lokKluc > 1; DELETE FROM dDelEdinica WHERE ediKluc > 1; DELETE FROM dFirmi WHERE firKluc > 1; " &
                 "DELETE FROM dAktivnosti WHERE aktKluc NOT IN (0, 1000, 2000, 5100, 5200, 5300, 5400, 5500); " &
                 "UPDATE dKorisnici SET korLozinka = '" & adminPassword & "' WHERE korKluc = 1")
     End Sub
@@ -216,7 +214,7 @@ Friend Module Mail
         Dim headers = message.Substring(0, split).Replace(vbCrLf & " ", " ").Split({vbCrLf}, StringSplitOptions.None)
         Dim header = Function(name As String) headers.First(Function(h) h.StartsWith(name & ": ")).Substring(name.Length + 2)
         Dim body = message.Substring(split + 4)
-        If header("Content-Transfer-Encoding") = "base64" Then body = Text.Encoding.UTF8.GetString(Convert.FromBase64String(body))
+        If headers.Contains("Content-Transfer-Encoding: base64") Then body = Text.Encoding.UTF8.GetString(Convert.FromBase64String(body))
         Return {header("To"), Decode(header("Subject")), body}
     End Function
 

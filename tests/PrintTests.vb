@@ -77,6 +77,10 @@ Public Class PrintTests
         Run(Sub()
                 Forms.frmGlavna.НеделенПрегледToolStripMenuItem.PerformClick()
                 Dim review = Forms.frmPregledAktivnosti
+                ' Before any display the summary prints with nothing in it.
+                review.btnPregledZbiren.PerformClick()
+                Assert.Equal("crPregledAktivnostiZbiren.rpt", Viewer().lblReport.Text)
+                Assert.Equal(0, Viewer().gridRows.Rows.Count)
                 review.btnPrikazi.PerformClick()
                 Assert.Equal(2, review.gridBaza.Rows.Count)
                 review.btnPregledZbiren.PerformClick()

@@ -20,10 +20,13 @@ Public Class RegisterTests
 
     <Fact>
     Public Sub EmployeesAreSearchedAddedChangedAndDeleted()
+        Db.Execute("INSERT INTO dFirmi (firKluc, firIme) VALUES (2, N'Филијала'); UPDATE dKorisnici SET korFirma = 2 WHERE korKluc = 3")
         Run(Sub()
                 Forms.frmGlavna.MeniGoreAdmin.PerformClick()
                 Dim register = Forms.frmVraboteni
                 Assert.Equal({"1|Администратор Систем", "2|Ана Петрова", "3|Иван Иванов"}, Cells(register.gridBaza).OrderBy(Function(t) t))
+                Choose(register.gridBaza, "3")
+                Assert.Equal(2, CInt(register.cmbFirma.SelectedValue))
                 For Each search In {Tuple.Create(1, "Ив", "3|Иван Иванов"), Tuple.Create(2, "Пет", "2|Петрова Ана"), Tuple.Create(0, "3", "3|Иван Иванов")}
                     register.cmbBaraj.SelectedIndex = search.Item1
                     register.txtBaraj.Text = search.Item2
@@ -80,10 +83,18 @@ Public Class RegisterTests
                 Assert.Equal({"0|2"}, Cells(grants.gridBaza))
             End Sub)
         CloseAll()
+        Db.AddEntry(2, Now.Date, 1, "08:00", "12:00")
+        Db.AddEntry(3, Now.Date, 1, "08:00", "10:00", location:=2)
         StartAndLogIn("sef", "sef")
         Run(Sub()
                 Forms.frmGlavna.ПериодиченПрегледToolStripMenuItem.PerformClick()
-                Assert.Equal({"Иван Иванов"}, Forms.frmPeriodicenPregled.cmbVraboten.Items.Cast(Of DataRowView)().Select(Function(r) r("ImePrezime").ToString()))
+                Dim review = Forms.frmPeriodicenPregled
+                Assert.Equal({"Иван Иванов"}, review.cmbVraboten.Items.Cast(Of DataRowView)().Select(Function(r) r("ImePrezime").ToString()))
+                ' The footer counts only what the grid shows.
+                review.cmbVraboten.SelectedIndex = -1
+                review.btnPrikazi.PerformClick()
+                Assert.Equal({"3"}, Cells(review.gridBaza, 2))
+                Assert.Equal({"Број на вработени: 1", "Вкупно изработени: 2 часови и 0 минути"}, {review.lblVraboteni.Text, review.lblvreme.Text})
             End Sub)
     End Sub
 
@@ -91,12 +102,23 @@ Public Class RegisterTests
     Public Sub BusinessUnitGrantNarrowsTheReviewsOfALevel2User()
         Db.Execute("INSERT INTO dKorisnici (korKluc, korIme, korPrezime, korUser, korLozinka, korPrivilegii, korStatus, korFirma, korSektor) VALUES (4, N'Шеф', N'Шефов', N'sef', N'sef', 2, 1, 1, 1); " &
                    "INSERT INTO dDelEdinica (ediKluc, ediOpis) VALUES (2, N'Лабораторија'); UPDATE dKorisnici SET korDelEdinica = 2 WHERE korKluc = 2")
+        ' Without any granted unit the user sees no one.
+        CloseAll()
+        StartAndLogIn("sef", "sef")
+        Run(Sub()
+                Forms.frmGlavna.ПериодиченПрегледToolStripMenuItem.PerformClick()
+                Assert.Empty(Forms.frmPeriodicenPregled.cmbVraboten.Items)
+            End Sub)
+        CloseAll()
+        StartAndLogIn()
         Run(Sub()
                 Forms.frmGlavna.MeniGoreAdmin.PerformClick()
                 Choose(Forms.frmVraboteni.gridBaza, "4")
                 Assert.True(Forms.frmVraboteni.btnPrivDelEdinica.Enabled)
                 Forms.frmVraboteni.btnPrivDelEdinica.PerformClick()
                 Dim grants = Forms.frmPrivilegijaDelEdinica
+                ' Delete with no grant listed does nothing.
+                grants.Button2.PerformClick()
                 grants.cmbDelEdinica.SelectedValue = 2
                 grants.Button1.PerformClick()
                 Assert.Equal({"0|2"}, Cells(grants.gridBaza))
@@ -180,7 +202,31 @@ Public Class RegisterTests
                 register.btnNov.PerformClick()
                 Assert.Equal("3", register.txtKluc.Text)
             End Sub)
+        ' A key that is taken is refused with a message, and the entry goes on.
+        Dim refused = Answering(Sub()
+                                    register.txtKluc.Text = "2"
+                                    register.txtOpis.Text = "Битола"
+                                    register.btnPromeni.PerformClick()
+                                    Assert.False(register.btnNov.Enabled)
+                                    register.txtKluc.Text = "3"
+                                End Sub)
+        Assert.Equal({"Шифрата веќе постои во базата! Пробајте повторно."}, refused)
+        Assert.Equal("Скопје", Db.Query("SELECT lokIme FROM dLokacii WHERE lokKluc = 2").Rows(0)(0))
         AddChangeDelete(register, "3", "dLokacii", "lokKluc", "lokIme", "lokStatus")
+    End Sub
+
+    <Fact>
+    Public Sub LocationsOpenWithNoLocationListed()
+        Db.Execute("UPDATE dLokacii SET lokKluc = -lokKluc WHERE lokKluc > 0")
+        Try
+            Run(Sub()
+                    Forms.frmGlavna.MeniGoreAdminLokacii.PerformClick()
+                    Assert.Empty(Cells(Forms.frmLokacii.gridBaza))
+                    Assert.Equal("", Forms.frmLokacii.txtKluc.Text)
+                End Sub)
+        Finally
+            Db.Execute("UPDATE dLokacii SET lokKluc = -lokKluc WHERE lokKluc < 0")
+        End Try
     End Sub
 
     <Fact>

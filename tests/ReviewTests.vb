@@ -65,6 +65,12 @@ Public Class ReviewTests
                 monthly.cmbVraboten.SelectedValue = 3
                 monthly.btnPrikazi.PerformClick()
                 Assert.Equal({"3|Иван|08:00"}, Cells(monthly.gridBaza, 0, 1, 7))
+
+                ' A double-click on a month with no rows opens nothing.
+                monthly.txtGodina.Text = "2000"
+                monthly.btnPrikazi.PerformClick()
+                Raise(monthly.gridBaza, "OnDoubleClick")
+                Assert.DoesNotContain(Forms.frmGlavna.MdiChildren, Function(f) TypeOf f Is frmEdinecen)
             End Sub)
     End Sub
 
@@ -148,11 +154,24 @@ Public Class ReviewTests
         Assert.StartsWith("Периодичен извештај од: ", sent(1)(1))
         Assert.Contains("Дневен извештај за ден: " & day.ToString("dd.MM.yyyy"), sent(1)(2))
         Assert.Contains("Дневен извештај за ден: " & day.AddDays(1).ToString("dd.MM.yyyy"), sent(1)(2))
+
+        ' A period with no worked days is mailed too.
+        Answering(Sub()
+                      individual.cmbPeriod.SelectedIndex = 2
+                      individual.txtDataOd.Value = Month.AddDays(10)
+                      individual.txtDataDo.Value = Month.AddDays(12)
+                      individual.btnPrikazi.PerformClick()
+                      Assert.Empty(Cells(individual.gridBaza))
+                      individual.btnEmailPeriod.PerformClick()
+                  End Sub, input:="")
+        Assert.Equal(3, Mail.Received().Skip(before).Count())
     End Sub
 
     <Fact>
     Public Sub PeriodicReviewFiltersSortsCountsAndShowsEntries()
         Db.AddEntry(3, Month.AddYears(-1).AddDays(4), 1, "08:00", "16:00", activity:=5300)
+        ' The column of entries counts them, whatever their numbers.
+        Db.Execute("UPDATE dRabVreme SET vreKluc = 2 WHERE vreDosie = 3")
         Run(Sub()
                 Forms.frmGlavna.ПериодиченПрегледToolStripMenuItem.PerformClick()
                 Dim review = Forms.frmPeriodicenPregled
@@ -160,7 +179,7 @@ Public Class ReviewTests
                 review.txtDataOd.Value = Month.AddDays(10)
                 review.btnPrikazi.PerformClick()
                 Dim d = Function(n As Integer) CStr(Month.AddDays(n))
-                Assert.Equal({d(4) & "|3|8 часови и 0 минути", d(3) & "|2|8 часови и 0 минути", d(2) & "|2|8 часови и 0 минути"}, Cells(review.gridBaza, 1, 2, 4))
+                Assert.Equal({d(4) & "|3|8 часови и 0 минути|1", d(3) & "|2|8 часови и 0 минути|1", d(2) & "|2|8 часови и 0 минути|3"}, Cells(review.gridBaza, 1, 2, 4, 5))
                 Assert.Equal({"Број на вработени: 2", "Број на активности: 4", "Број на проекти: 2", "Вкупно изработени: 24 часови и 30 минути"},
                              {review.lblVraboteni.Text, review.lblAktivnosti.Text, review.lblProekti.Text, review.lblvreme.Text})
 
@@ -176,9 +195,10 @@ Public Class ReviewTests
                 Assert.Equal({d(3)}, Cells(review.gridBaza, 1))
                 review.cmbAktivnost.SelectedValue = 0
 
+                ' The end chosen first stays when the start is chosen after it.
                 review.cmbPeriod.SelectedIndex = 4
-                review.txtDataOd.Value = Month.AddDays(2)
                 review.txtDataDo.Value = Month.AddDays(3)
+                review.txtDataOd.Value = Month.AddDays(2)
                 review.cmbVraboten.SelectedValue = 2
                 review.btnPrikazi.PerformClick()
                 Assert.Equal({d(2), d(3)}, Cells(review.gridBaza, 1).OrderBy(Function(x) CDate(x)))
@@ -202,6 +222,13 @@ Public Class ReviewTests
                 Assert.Equal({"2|Ана Петрова"}, Cells(review.gridBaza1, 1, 2))
                 review.gridBaza1.CurrentCell = review.gridBaza1.Rows(0).Cells(0)
                 Assert.Equal({"1", "3"}, Cells(review.GridBaza2, 0))
+
+                ' In a free range the end chosen first stays when the start is chosen after it.
+                review.cmbPeriod.SelectedIndex = 4
+                review.txtDataDo.Value = Month.AddDays(3)
+                review.txtDataOd.Value = Month.AddDays(2)
+                review.btnPrikazi.PerformClick()
+                Assert.Equal({"1000", "2000", "5100"}, Cells(review.gridBaza, 1).OrderBy(Function(x) x))
             End Sub)
     End Sub
 End Class

@@ -20,6 +20,21 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub WithoutTheUpdateListTheProgramStillShowsLogin()
+        Dim published = Path.Combine(Repo.Root, ".run", "web", "updateRabVremeAdm.txt")
+        File.Move(published, published & ".away")
+        Try
+            Run(Sub()
+                    Forms.frmGlavna.Show()
+                    Application.DoEvents()
+                    Assert.True(Forms.frmVlez.Visible)
+                End Sub)
+        Finally
+            File.Move(published & ".away", published)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnlistedVersionStartsUpdaterAndEnds()
         Dim published = Path.Combine(Repo.Root, ".run", "web", "updateRabVremeAdm.txt")
         Dim startedLog = "/Pelvovex/FenbeniaVremeAdm/started.log"

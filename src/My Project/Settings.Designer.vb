@@ -55,6 +55,32 @@ Namespace My
                 Me("NaKojMail") = value
             End Set
         End Property
+
+        ' The database account and the mail password come from the program's .config file
+        ' (App.config), not from the program itself.
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property UserBaza() As String
+            Get
+                Return CType(Me("UserBaza"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property PassBaza() As String
+            Get
+                Return CType(Me("PassBaza"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property PassMail() As String
+            Get
+                Return CType(Me("PassMail"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
