@@ -1319,8 +1319,8 @@ Public Class frmEdinecen
         My.Settings.NaKojMail = Promenliva.ToString()
         My.Settings.Save()
 
-        ' This needs a selected row in gridBaza. When the day list is empty, CurrentRow is Nothing
-        ' and this line throws.
+        ' This needs a selected row in gridBaza. An empty day list has no day to mail.
+        If gridBaza.CurrentRow Is Nothing Then Exit Sub
         OdGridData = gridBaza.CurrentRow.Cells(1).Value.ToString
 
         Dim Prakjac As New System.Net.Mail.SmtpClient

@@ -155,13 +155,14 @@ Public Class ReviewTests
         Assert.Contains("Дневен извештај за ден: " & day.ToString("dd.MM.yyyy"), sent(1)(2))
         Assert.Contains("Дневен извештај за ден: " & day.AddDays(1).ToString("dd.MM.yyyy"), sent(1)(2))
 
-        ' A period with no worked days is mailed too.
+        ' A period with no worked days is mailed too; it has no day to mail.
         Answering(Sub()
                       individual.cmbPeriod.SelectedIndex = 2
                       individual.txtDataOd.Value = Month.AddDays(10)
                       individual.txtDataDo.Value = Month.AddDays(12)
                       individual.btnPrikazi.PerformClick()
                       Assert.Empty(Cells(individual.gridBaza))
+                      individual.btnEmail.PerformClick()
                       individual.btnEmailPeriod.PerformClick()
                   End Sub, input:="")
         Assert.Equal(3, Mail.Received().Skip(before).Count())
