@@ -7,9 +7,7 @@ Public Class frmGlavna
         Jazici()
         NajdiUpdate()
 
-        Dim denes As Date
-        denes = Now() 'Ova e samo zatoa sto toj vrakja i vreme pa ja zema samo datumot
-        DenesnaData = denes.Date 'Vo promenliva vo modul ja zema denesniot datum
+        DenesnaData = Now.Date 'Vo promenliva vo modul ja zema denesniot datum
 
         Vreme.Start()
 
@@ -24,28 +22,28 @@ Public Class frmGlavna
     Private Sub NajdiUpdate()
 
 
-        Dim updatestranica1 As HttpWebRequest
-        updatestranica1 = WebRequest.Create("http://timetracking.example/updateRabVremeAdm.txt")
+        Dim updateBaranje As HttpWebRequest
+        updateBaranje = WebRequest.Create("http://timetracking.example/updateRabVremeAdm.txt")
 
-        Dim updatestranica2 As HttpWebResponse
+        Dim updateOdgovor As HttpWebResponse
         Dim updateceli As String
         Try
-            updatestranica2 = updatestranica1.GetResponse()
-            Dim s1 As New System.IO.StreamReader(updatestranica2.GetResponseStream)
+            updateOdgovor = updateBaranje.GetResponse()
+            Dim citac As New System.IO.StreamReader(updateOdgovor.GetResponseStream)
 
-            updateceli = s1.ReadToEnd()
-            s1.Close()
-            updatestranica2.Close()
+            updateceli = citac.ReadToEnd()
+            citac.Close()
+            updateOdgovor.Close()
         Catch ex As WebException
             ' Without the update server the program starts as the version it is.
             updateceli = Application.ProductVersion
         End Try
 
 
-        Dim verzijaNova As String = Application.ProductVersion
+        Dim verzijaTekovna As String = Application.ProductVersion
 
 
-        If updateceli.Contains(verzijaNova) = True Then
+        If updateceli.Contains(verzijaTekovna) = True Then
 
             With frmVlez
                 .MdiParent = Me

@@ -7,21 +7,19 @@ Public Class frmPromeniLozinka
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim user As Object = ModulOpst.KorisnikID
-        Dim pass As Object = txtLozinka.Text
-        Dim KonekcionString As New SqlConnection
+        Dim Konekcija As New SqlConnection
         Dim Komanda As New SqlCommand
         Dim Rezultat As SqlDataReader
 
 
-        KonekcionString.ConnectionString = ModulOpst.Konekcija
-        KonekcionString.Close()
-        Komanda.Connection = KonekcionString
-        Komanda = New SqlCommand("Login", KonekcionString)
+        Konekcija.ConnectionString = ModulOpst.Konekcija
+        Konekcija.Close()
+        Komanda.Connection = Konekcija
+        Komanda = New SqlCommand("Login", Konekcija)
         Komanda.CommandType = CommandType.StoredProcedure
         Komanda.Parameters.AddWithValue("@username", ModulOpst.KorisnikUser)
         Komanda.Parameters.AddWithValue("@password", txtStaraLozinka.Text)
-        KonekcionString.Open()
+        Konekcija.Open()
         Rezultat = Komanda.ExecuteReader
         If Rezultat.HasRows Then
             If txtLozinka.Text = txtPotvrda.Text Then
@@ -38,24 +36,24 @@ Public Class frmPromeniLozinka
             txtLozinka.Focus()
 
         End If
-        KonekcionString.Close()
+        Konekcija.Close()
 
     End Sub
 
     Private Sub PromeniLozinka()
-        Dim KonekcionString As New SqlConnection
+        Dim Konekcija As New SqlConnection
         Dim Komanda As New SqlCommand
         Dim SQLKomanda As String
 
         SQLKomanda = "UPDATE dKorisnici SET  korLozinka = @lozinka WHERE korKluc = @kluc"
-        KonekcionString.ConnectionString = ModulOpst.Konekcija
+        Konekcija.ConnectionString = ModulOpst.Konekcija
         Komanda.CommandText = SQLKomanda
         Komanda.Parameters.AddWithValue("@lozinka", txtLozinka.Text)
         Komanda.Parameters.AddWithValue("@kluc", CStr(ModulOpst.KorisnikID))
-        Komanda.Connection = KonekcionString
-        KonekcionString.Open()
+        Komanda.Connection = Konekcija
+        Konekcija.Open()
         Komanda.ExecuteNonQuery()
-        KonekcionString.Close()
+        Konekcija.Close()
     End Sub
 
 

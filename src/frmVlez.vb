@@ -41,29 +41,25 @@ Public Class frmVlez
 #Region " Form Funktions "
 
     Private Sub Vlez()
-        Dim KorisnikID = Me.txtKorisnikID.Text
-        Dim KorisnikLozinka = Me.txtKorisnikLozinka.Text
         Dim KorisnikPocetnaLozinka As String = ""
 #Region " Login - stored procedure "
         Dim Konekcija As New SqlConnection
-        Dim cmd As New SqlCommand
 
         Konekcija.ConnectionString = ModulOpst.Konekcija
         Konekcija.Close()
 
-        cmd.Connection = Konekcija
-        Dim InstalacijaSqlCmd As New SqlCommand("Login", Konekcija)
-        InstalacijaSqlCmd.CommandType = CommandType.StoredProcedure
+        Dim LoginSqlCmd As New SqlCommand("Login", Konekcija)
+        LoginSqlCmd.CommandType = CommandType.StoredProcedure
 
-        InstalacijaSqlCmd.Parameters.AddWithValue("@username", Me.txtKorisnikID.Text)
-        InstalacijaSqlCmd.Parameters.AddWithValue("@password", Me.txtKorisnikLozinka.Text)
+        LoginSqlCmd.Parameters.AddWithValue("@username", Me.txtKorisnikID.Text)
+        LoginSqlCmd.Parameters.AddWithValue("@password", Me.txtKorisnikLozinka.Text)
 
         Konekcija.Open()
 
-        Dim InstalacijaSqlCDr As SqlDataReader
-        InstalacijaSqlCDr = InstalacijaSqlCmd.ExecuteReader()
+        Dim LoginSqlDr As SqlDataReader
+        LoginSqlDr = LoginSqlCmd.ExecuteReader()
 
-        If InstalacijaSqlCDr.HasRows Then
+        If LoginSqlDr.HasRows Then
 #Region " Connect za selektirani ID "
             Dim ConnectsUser As New SqlConnection
             Dim CmdSelUser As New SqlCommand
