@@ -37,7 +37,7 @@ Module ModulOpst
     Public FirmaID As Integer
     Public FirmaIme As String
 #End Region
-#Region "Promenlivi za formata frmPrikazEdinstvenDiev"
+#Region "Promenlivi za formata frmEdinecen"
     Public EdinecenDataMesec As Integer
     Public EdinecenDataGodina As Integer
     Public EdinecenDosie As Integer
@@ -238,18 +238,18 @@ Module ModulOpst
         Dim datareadertekst = "SELECT preLokacija FROM dPrivDelEdinici where preDosie = @dosie"
         cmPrivilegiiDelEdinica.CommandText = datareadertekst
         cmPrivilegiiDelEdinica.Connection = conPrivilegiiDelEdinica
-        Dim dr2 As SqlClient.SqlDataReader
+        Dim dr As SqlClient.SqlDataReader
 
         conPrivilegiiDelEdinica.Open()
         cmPrivilegiiDelEdinica = New SqlClient.SqlCommand(datareadertekst, conPrivilegiiDelEdinica)
         cmPrivilegiiDelEdinica.Parameters.AddWithValue("@dosie", KorisnikID)
-        dr2 = cmPrivilegiiDelEdinica.ExecuteReader()
-        If dr2.HasRows = True Then
-            While dr2.Read()
+        dr = cmPrivilegiiDelEdinica.ExecuteReader()
+        If dr.HasRows = True Then
+            While dr.Read()
                 Try
                     ' If reading the value throws, retScalar keeps the previous row's value (0 on
                     ' the first row), and a term is still appended for this row.
-                    retScalar = dr2.GetValue(0)
+                    retScalar = dr.GetValue(0)
                 Catch ex As Exception
                 End Try
                 retScalarText = "korDelEdinica = " & retScalar & " OR " & retScalarText
@@ -273,25 +273,25 @@ Module ModulOpst
         Dim retScalar As Integer
         Dim retScalarText As String = ""
 
-        Dim conPrivilegiiDelEdinica As New SqlClient.SqlConnection
-        Dim cmPrivilegiiDelEdinica As New SqlClient.SqlCommand
+        Dim conPrivilegiiLokacija As New SqlClient.SqlConnection
+        Dim cmPrivilegiiLokacija As New SqlClient.SqlCommand
 
-        conPrivilegiiDelEdinica.ConnectionString = Konekcija
+        conPrivilegiiLokacija.ConnectionString = Konekcija
 
         Dim datareadertekst = "SELECT prlLokacija FROM dPrivLokacii where prlDosie = @dosie"
-        cmPrivilegiiDelEdinica.CommandText = datareadertekst
-        cmPrivilegiiDelEdinica.Connection = conPrivilegiiDelEdinica
-        Dim dr2 As SqlClient.SqlDataReader
+        cmPrivilegiiLokacija.CommandText = datareadertekst
+        cmPrivilegiiLokacija.Connection = conPrivilegiiLokacija
+        Dim dr As SqlClient.SqlDataReader
 
-        conPrivilegiiDelEdinica.Open()
-        cmPrivilegiiDelEdinica = New SqlClient.SqlCommand(datareadertekst, conPrivilegiiDelEdinica)
-        cmPrivilegiiDelEdinica.Parameters.AddWithValue("@dosie", KorisnikID)
-        dr2 = cmPrivilegiiDelEdinica.ExecuteReader()
-        If dr2.HasRows = True Then
+        conPrivilegiiLokacija.Open()
+        cmPrivilegiiLokacija = New SqlClient.SqlCommand(datareadertekst, conPrivilegiiLokacija)
+        cmPrivilegiiLokacija.Parameters.AddWithValue("@dosie", KorisnikID)
+        dr = cmPrivilegiiLokacija.ExecuteReader()
+        If dr.HasRows = True Then
 
-            While dr2.Read()
+            While dr.Read()
                 Try
-                    retScalar = dr2.GetValue(0)
+                    retScalar = dr.GetValue(0)
                 Catch ex As Exception
                 End Try
                 retScalarText = "korSektor = " & retScalar & " OR " & retScalarText
@@ -305,7 +305,7 @@ Module ModulOpst
         Else
             PrivilegiiLokaciiCelTekst = "1 = 0"
         End If
-        conPrivilegiiDelEdinica.Close()
+        conPrivilegiiLokacija.Close()
     End Sub
 #End Region
 
@@ -407,16 +407,16 @@ Module ModulOpst
 
     Public Sub PopolniGridVraboteni()
 
-        Dim conDelEdinici As New SqlClient.SqlConnection
+        Dim conSifrarnik As New SqlClient.SqlConnection
         Dim bs As New BindingSource
         Dim sql As String
 
 
-        conDelEdinici.ConnectionString = Konekcija
+        conSifrarnik.ConnectionString = Konekcija
         ' The catalogue excludes keys 0 and 1, whereas ImePrezimePregled includes key 0.
         sql = "SELECT korKluc, korIme + ' ' + korPrezime AS ImePrezime FROM dKorisnici WHERE korStatus = 1 AND korKluc > 1"
 
-        Dim dad As New SqlClient.SqlDataAdapter(sql, conDelEdinici)
+        Dim dad As New SqlClient.SqlDataAdapter(sql, conSifrarnik)
         Dim ds As New DataSet
         dad.Fill(ds, "dkorisnici")
         bs.DataSource = ds.Tables(0)
@@ -438,12 +438,12 @@ Module ModulOpst
     End Sub
 
     Public Sub barajGridVraboteni()
-        Dim conDelEdinici As New SqlClient.SqlConnection
+        Dim conSifrarnik As New SqlClient.SqlConnection
         Dim bs As New BindingSource
         Dim sql As String
 
 
-        conDelEdinici.ConnectionString = Konekcija
+        conSifrarnik.ConnectionString = Konekcija
 
 
         If BarajPo = 0 Then
@@ -457,7 +457,7 @@ Module ModulOpst
         ' and the search text is passed as @tekst.
         sql = "SELECT korKluc, korIme + ' ' + korPrezime AS ImePrezime FROM dKorisnici WHERE korKluc > 1 AND korStatus = 1 AND (" & KojClen & " LIKE @tekst + '%' OR " & KojClen2 & " LIKE @tekst + '%')"
 
-        Dim dad As New SqlClient.SqlDataAdapter(sql, conDelEdinici)
+        Dim dad As New SqlClient.SqlDataAdapter(sql, conSifrarnik)
         dad.SelectCommand.Parameters.AddWithValue("@tekst", frmPrikazSifrarnik.txtPrebaraj.Text)
         Dim ds As New DataSet
         dad.Fill(ds, "dkorisnici")
@@ -479,16 +479,16 @@ Module ModulOpst
 
     Public Sub PopolniGridProekti()
 
-        Dim conDelEdinici As New SqlClient.SqlConnection
+        Dim conSifrarnik As New SqlClient.SqlConnection
         Dim bs As New BindingSource
         Dim sql As String
 
 
-        conDelEdinici.ConnectionString = Konekcija
+        conSifrarnik.ConnectionString = Konekcija
         sql = "SELECT proKluc, proSifra, proIme FROM dProekti WHERE proStatus = 1 AND proKluc > 1"
 
 
-        Dim dad As New SqlClient.SqlDataAdapter(sql, conDelEdinici)
+        Dim dad As New SqlClient.SqlDataAdapter(sql, conSifrarnik)
         Dim ds As New DataSet
         dad.Fill(ds, "dProekti")
 
@@ -510,12 +510,12 @@ Module ModulOpst
     End Sub
 
     Public Sub barajGridProekti()
-        Dim conDelEdinici As New SqlClient.SqlConnection
+        Dim conSifrarnik As New SqlClient.SqlConnection
         Dim bs As New BindingSource
         Dim sql As String
 
 
-        conDelEdinici.ConnectionString = Konekcija
+        conSifrarnik.ConnectionString = Konekcija
 
 
         If BarajPo = 0 Then
@@ -528,7 +528,7 @@ Module ModulOpst
         ' The project code is matched by prefix, while the name is matched anywhere in the text.
         sql = "SELECT proKluc, proSifra, proIme FROM dProekti WHERE proKluc >= 1 AND proStatus = 1 AND (" & KojClen & " LIKE @tekst + '%' OR " & KojClen2 & " LIKE '%' + @tekst + '%')"
 
-        Dim dad As New SqlClient.SqlDataAdapter(sql, conDelEdinici)
+        Dim dad As New SqlClient.SqlDataAdapter(sql, conSifrarnik)
         dad.SelectCommand.Parameters.AddWithValue("@tekst", frmPrikazSifrarnik.txtPrebaraj.Text)
         Dim ds As New DataSet
         dad.Fill(ds, "dProekti")
@@ -550,18 +550,18 @@ Module ModulOpst
 
     Public Sub PopolniGridAktivnosti()
 
-        Dim conDelEdinici As New SqlClient.SqlConnection
+        Dim conSifrarnik As New SqlClient.SqlConnection
         Dim bs As New BindingSource
         Dim sql As String
 
 
-        conDelEdinici.ConnectionString = Konekcija
+        conSifrarnik.ConnectionString = Konekcija
         ' Column 0 here is aktSifra, not aktKluc, so the value VratiGo returns for activities is
         ' the code.
         sql = "SELECT aktSifra, aktIme FROM dAktivnosti WHERE aktStatus = 1 AND aktKluc >= 1"
 
 
-        Dim dad As New SqlClient.SqlDataAdapter(sql, conDelEdinici)
+        Dim dad As New SqlClient.SqlDataAdapter(sql, conSifrarnik)
         Dim ds As New DataSet
         dad.Fill(ds, "dAktivnosti")
 
@@ -579,12 +579,12 @@ Module ModulOpst
     End Sub
 
     Public Sub barajGridAktivnost()
-        Dim conDelEdinici As New SqlClient.SqlConnection
+        Dim conSifrarnik As New SqlClient.SqlConnection
         Dim bs As New BindingSource
         Dim sql As String
 
 
-        conDelEdinici.ConnectionString = Konekcija
+        conSifrarnik.ConnectionString = Konekcija
 
         If BarajPo = 0 Then
             KojClen = "aktSifra"
@@ -597,7 +597,7 @@ Module ModulOpst
         ' which is the reverse of the project search.
         sql = "SELECT aktSifra, aktIme FROM dAktivnosti WHERE aktKluc >= 1 AND aktstatus = 1 AND (" & KojClen & " LIKE '%' + @tekst + '%' OR " & KojClen2 & " LIKE @tekst + '%')"
 
-        Dim dad As New SqlClient.SqlDataAdapter(sql, conDelEdinici)
+        Dim dad As New SqlClient.SqlDataAdapter(sql, conSifrarnik)
         dad.SelectCommand.Parameters.AddWithValue("@tekst", frmPrikazSifrarnik.txtPrebaraj.Text)
         Dim ds As New DataSet
         dad.Fill(ds, "dAktivnosti")
