@@ -5,12 +5,12 @@ Public Class frmPrikazSifrarnik
         txtPrebaraj.Focus()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOdberi.Click
+    Private Sub btnOdberi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOdberi.Click
         ComboBoxPrenos.SelectedValue = VratiGo(vrateno)
         Me.Close()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOtkazi.Click
+    Private Sub btnOtkazi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOtkazi.Click
         Me.Close()
     End Sub
 
@@ -23,7 +23,7 @@ Public Class frmPrikazSifrarnik
         If e.KeyCode = Keys.Escape Then 'Eskejp
             Me.Close()
         ElseIf e.KeyCode = Keys.Enter Then
-            ' Enter in the search box selects nothing here; TextBox1_KeyDown then moves focus to
+            ' Enter in the search box selects nothing here; txtPrebaraj_KeyDown then moves focus to
             ' the grid, so a second Enter picks the entry.
             If txtPrebaraj.Focused = True Then
 
@@ -35,7 +35,7 @@ Public Class frmPrikazSifrarnik
 
     End Sub
 
-    Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPrebaraj.KeyDown
+    Private Sub txtPrebaraj_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPrebaraj.KeyDown
         If e.KeyCode = Keys.Enter Then
             gridBaza.Focus()
         End If

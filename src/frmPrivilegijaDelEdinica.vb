@@ -1,6 +1,6 @@
 Public Class frmPrivilegijaDelEdinica
 
-    Private Sub rmPrivilegijaDelEdinica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPrivilegijaDelEdinica_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PopolniDelEdinici()
         PopolniGrid()
     End Sub

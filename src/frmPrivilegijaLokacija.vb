@@ -5,7 +5,7 @@ Public Class frmPrivilegijaLokacija
     ''' </summary>
     Dim kojaSifra As Integer
 
-    Private Sub frmPrivilegija_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPrivilegijaLokacija_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         PopolniLokacii()
         PopolniGrid()
     End Sub
