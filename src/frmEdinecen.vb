@@ -52,7 +52,7 @@ Public Class frmEdinecen
     Private TekstVoEmail As String
     Private TekstVoEmailPeriod As String
     Private EdnaAktivnostVoEmail As String
-    Private ZaKOjaData As Date
+    Private ZaKojaData As Date
 
 
 
@@ -1492,8 +1492,8 @@ Public Class frmEdinecen
         If reader.HasRows = True Then
             While reader.Read
 
-                ' ZaKOjaData passes the day to tekstZaEmailPeriod through a field.
-                ZaKOjaData = reader.GetValue(0)
+                ' ZaKojaData passes the day to tekstZaEmailPeriod through a field.
+                ZaKojaData = reader.GetValue(0)
                 tekstZaEmailPeriod()
 
                 ' If a day has no joined entries, TekstVoEmail still holds the previous day's
@@ -1525,7 +1525,7 @@ Public Class frmEdinecen
         Dim reader As SqlClient.SqlDataReader
         Dim NazivProekt As String
         Dim OpisNaAktivnost As String
-        Dim ZaglavjeEmail As String = "  Дневен извештај за ден: " & Format(ZaKOjaData, "dd.MM.yyyy")
+        Dim ZaglavjeEmail As String = "  Дневен извештај за ден: " & Format(ZaKojaData, "dd.MM.yyyy")
         Dim Tekst As String = ""
         Dim SQLQuery As String = ""
         Dim BrojEmail As Integer = 1
@@ -1539,7 +1539,7 @@ Public Class frmEdinecen
         myCommand.Connection = myConnection
         myConnection.Open()
         myCommand = New SqlCommand(SQLQuery, myConnection)
-        myCommand.Parameters.AddWithValue("@Data", Format(ZaKOjaData, "yyyy/MM/dd"))
+        myCommand.Parameters.AddWithValue("@Data", Format(ZaKojaData, "yyyy/MM/dd"))
         myCommand.Parameters.AddWithValue("@Dosie", CStr(EdinecenDosie))
         reader = myCommand.ExecuteReader()
 

@@ -631,9 +631,9 @@ Public Class frmPeriodicenPregled
         OdGridData = gridBaza.CurrentRow.Cells.Item(1).Value.ToString
         OdGridDosie = gridBaza.CurrentRow.Cells.Item(2).Value.ToString
 
-        Dim Konekcija1 As New sqlclient.SqlConnection
+        Dim Konekcija1 As New SqlClient.SqlConnection
         Konekcija1.ConnectionString = Konekcija
-        Dim Adapter As sqlclient.SqlDataAdapter
+        Dim Adapter As SqlClient.SqlDataAdapter
         Dim Cmd1 As New BindingSource
         Dim Ds As DataSet
 
@@ -641,7 +641,7 @@ Public Class frmPeriodicenPregled
         ' The column order here fixes the indexes used below. Columns 3, 4, 6 and 7 are keys and
         ' are hidden, and 1 and 2 are shown as HH:mm.
         Dim sqlRabVreme As String = "SELECT vreKluc, vreDataOd, vreDataDo, vreAktivnost, aktKluc, aktIme, vreProekt, proKluc, proSifra, vreOpis, vreCas, vreMin FROM dRabVreme, dAktivnosti, dProekti WHERE vreData = '" & Format(OdGridData, "yyyy/MM/dd") & "' AND vreDosie = '" & OdGridDosie & "' AND proKluc = vreProekt AND vreAktivnost = aktKluc ORDER by vreDataOd"
-        Adapter = New sqlclient.SqlDataAdapter(sqlRabVreme, Konekcija1)
+        Adapter = New SqlClient.SqlDataAdapter(sqlRabVreme, Konekcija1)
 
         Ds = New DataSet
         Adapter.Fill(Ds, "dRabVreme")
@@ -857,7 +857,7 @@ Public Class frmPeriodicenPregled
         Dim skonekcija As New SqlConnection
         Dim scmd As New SqlCommand
         ' Deletes every row of dPrintSQL, with no condition.
-        Dim sSQL As String = "DELETE FROM " & "dPrintSQL"
+        Dim sSQL As String = "DELETE FROM dPrintSQL"
         skonekcija.ConnectionString = Konekcija
         scmd.CommandText = sSQL
         scmd.Connection = skonekcija

@@ -24,7 +24,7 @@ Public Class frmPregledAktivnosti
 
     Dim Den As Date
     Dim NajdeAktivnost As Integer
-    Dim NajdeAktivnostime As String
+    Dim NajdeAktivnostIme As String
     Dim BrVrabEdnaAktivnost As Integer = 0
     Dim BrDenEdnaAktivnost As Integer = 0
     Dim Dosie As Integer = 0
@@ -271,7 +271,7 @@ Public Class frmPregledAktivnosti
                 ' so it must be set before they are called. Each helper opens its own connection
                 ' while this reader stays open on SqlConn.
                 NajdeAktivnost = CInt(SqlReader.GetValue(1))
-                NajdeAktivnostime = CStr(SqlReader.GetValue(2))
+                NajdeAktivnostIme = CStr(SqlReader.GetValue(2))
                 BrojVraboteniEdnaAktivnost()
                 BrojDenoviEdnaAktivnost()
 
@@ -279,7 +279,7 @@ Public Class frmPregledAktivnosti
                 With gridBaza
                     ' Each cell value is the text passed here, so PopolniGrid1 can read the activity
                     ' code back from column 1 with ToString and CInt.
-                    .Rows.Add(CStr(RedBroj), CStr(NajdeAktivnost), NajdeAktivnostime, CStr(BrVrabEdnaAktivnost), CStr(BrDenEdnaAktivnost), VkVreme)
+                    .Rows.Add(CStr(RedBroj), CStr(NajdeAktivnost), NajdeAktivnostIme, CStr(BrVrabEdnaAktivnost), CStr(BrDenEdnaAktivnost), VkVreme)
                     RedBroj = RedBroj + 1
                     'Вклучуваме печатење и го пишуваме во Print Табелата
                     SqlConn1 = New SqlConnection()
@@ -306,7 +306,7 @@ Public Class frmPregledAktivnosti
                     ' than the grid's # value: the first activity is stored with 2.
                     SqlCmd1.Parameters.AddWithValue("@printKluc", CStr(RedBroj))
                     SqlCmd1.Parameters.AddWithValue("@printTxt1", CStr(NajdeAktivnost))
-                    SqlCmd1.Parameters.AddWithValue("@printTxt2", CStr(NajdeAktivnostime))
+                    SqlCmd1.Parameters.AddWithValue("@printTxt2", CStr(NajdeAktivnostIme))
                     SqlCmd1.Parameters.AddWithValue("@printTxt3", CStr(BrVrabEdnaAktivnost))
                     SqlCmd1.Parameters.AddWithValue("@printTxt4", CStr(BrDenEdnaAktivnost))
                     SqlCmd1.Parameters.AddWithValue("@printTxt5", CStr(VkVreme))
