@@ -63,12 +63,12 @@ Public Class frmLokacii
 
         ' Only keys above zero are listed, the same cut-off as the search's lokKluc >= 1 for
         ' whole-number keys.
-        Dim sqlPrint1 As String = "SELECT lokKluc, lokIme FROM dLokacii WHERE lokKluc > 0"
+        Dim sqlGrid As String = "SELECT lokKluc, lokIme FROM dLokacii WHERE lokKluc > 0"
 
         ' Kept so Pecati reruns exactly the query behind the current grid contents.
-        sqlPrint = sqlPrint1
+        sqlPrint = sqlGrid
         gridBazaLizgac.BindingSource = bindSource
-        adapter = New SqlDataAdapter(sqlPrint1, sqlKonekcija)
+        adapter = New SqlDataAdapter(sqlGrid, sqlKonekcija)
         dataSet = New DataSet
         adapter.Fill(dataSet, "dLokacii")
 
@@ -228,7 +228,7 @@ Public Class frmLokacii
         ' The row is matched on the same @kluc that is written back, so the key itself cannot be
         ' changed here. Editing txtKluc retargets another row, or updates nothing without error if
         ' that key does not exist.
-        Dim idx As String = "UPDATE dLokacii SET  lokKluc = @kluc, " & _
+        Dim upd As String = "UPDATE dLokacii SET  lokKluc = @kluc, " & _
             "lokIme = @ime, " & _
             "lokStatus = @status, " & _
             "lokUserAdm = @korisnik, " & _
@@ -236,7 +236,7 @@ Public Class frmLokacii
             "lokFirma = @firma WHERE lokKluc = @kluc"
 
         sqlKonekcija.ConnectionString = Konekcija
-        sqlKomanda.CommandText = idx
+        sqlKomanda.CommandText = upd
         sqlKomanda.Connection = sqlKonekcija
         sqlKomanda.Parameters.AddWithValue("@kluc", txtKluc.Text)
         sqlKomanda.Parameters.AddWithValue("@ime", txtOpis.Text)
@@ -259,7 +259,6 @@ Public Class frmLokacii
     Private Sub BrisiPodatok()
 
         Dim DialogResultat As DialogResult
-        DialogResultat = New DialogResult
         ' MsgBox returns MsgBoxResult, and the comparison with DialogResult.Yes holds because both
         ' Yes values are 6.
         DialogResultat = MsgBox("Дали сте сигурни дека сакате да го избришете селектираниот рекорд?", _
@@ -475,21 +474,21 @@ Public Class frmLokacii
         Dim adapter As SqlDataAdapter
         Dim bindSource = New BindingSource
         Dim dataSet As DataSet
-        Dim sqlBaraj1 As String
+        Dim sqlBaraj As String
 
         Try
 
             ' Only fixed column names are spliced into the SQL, and the search text goes in as
             ' @baraj. It is a prefix match, so "12" finds 12, 120 and 1234, and empty text lists
             ' every row.
-            sqlBaraj1 = "SELECT " & prvclen & ", " & vtorclen & " FROM dLokacii " & _
+            sqlBaraj = "SELECT " & prvclen & ", " & vtorclen & " FROM dLokacii " & _
                 "WHERE lokKluc >= 1 AND " & kojclen & " LIKE @baraj + '%'"
 
-            sqlPrint = sqlBaraj1
+            sqlPrint = sqlBaraj
             ' Stored with sqlPrint so printing repeats the same search text.
             sqlPrintBaraj = txtBaraj.Text
 
-            adapter = New SqlDataAdapter(sqlBaraj1, sqlKonekcija)
+            adapter = New SqlDataAdapter(sqlBaraj, sqlKonekcija)
             adapter.SelectCommand.Parameters.AddWithValue("@baraj", txtBaraj.Text)
             dataSet = New DataSet
             gridBazaLizgac.BindingSource = bindSource

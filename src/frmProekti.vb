@@ -12,7 +12,7 @@ Public Class frmProekti
     Dim Tabela As String = "dProekti"
     Dim Report As String = "crProekti.rpt"
     Dim SifraOd As Integer = 0
-    Dim SifraDo As Integer = 00
+    Dim SifraDo As Integer = 0
     Dim pasiven As Integer    '1=pasiven; 0=aktiven;
 
 
